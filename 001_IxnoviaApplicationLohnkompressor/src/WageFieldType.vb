@@ -1,0 +1,16 @@
+Friend Enum WageFieldType
+	''' <summary>
+	''' Known types run from 1 to 9. Since 0 is undefined, an unassigned field holds no valid
+	''' member.
+	''' </summary>
+	Unknown = -1
+	PersonalNo = 1
+	Name = 2
+	Surname = 3
+	PerformanceDate = 4
+	MainCostUnit = 5
+	EntranceDate = 6
+	ExitDate = 7
+	WageTypeInfo = 8
+	PreviousMonthCorrection = 9
+End Enum

@@ -1,0 +1,61 @@
+using System;
+using System.Net.Http;
+
+using Newtonsoft.Json;
+
+namespace Ixnovia.Company.Datev.DCO.Communicator
+{
+    internal class Guard
+    {
+
+        #region Internal Methods
+
+        internal static void AgainstNull(object value, string exceptionMessage)
+        {
+            if (value == null)
+            {
+                throw new DcoClientException(exceptionMessage);
+            }
+        }
+
+        internal static void AgainstFalse(bool value, string exceptionMessage)
+        {
+            if (!value)
+            {
+                throw new DcoClientException(exceptionMessage);
+            }
+        }
+
+        internal static void AgainstEmpty(string value, string exceptionMessage)
+        {
+            if (string.IsNullOrEmpty(value))
+            {
+                throw new DcoClientException(exceptionMessage);
+            }
+        }
+
+        internal static void AgainstInvalidGuid(string value, string exceptionMessage)
+        {
+            if (!Guid.TryParse(value, out var _))
+            {
+                throw new DcoClientException(exceptionMessage);
+            }
+        }
+
+        internal static void AgainstApiError(HttpResponseMessage response, string exceptionMessage)
+        {
+            if (!response.IsSuccessStatusCode)
+            {
+                var apiError = JsonConvert.DeserializeObject<DcoErrorMessage>(response.Content.ReadAsStringAsync().Result);
+
+                var status = $"{(int)response.StatusCode} {response.StatusCode}";
+                var request = $"{response.RequestMessage.Method} {response.RequestMessage.RequestUri}";
+
+                throw new DcoApiException(exceptionMessage, apiError, status, request);
+            }
+        }
+
+        #endregion
+
+    }
+}

@@ -1,0 +1,10 @@
+namespace Ixnovia.Company.Klarna.Communicator
+{
+    enum SettlementHeaderType
+    {
+        NoHeader,
+        Summary,
+        Payout,
+        Transaction
+    }
+}

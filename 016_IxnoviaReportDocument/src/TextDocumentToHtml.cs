@@ -1,0 +1,6 @@
+namespace Ixnovia.Report.Document
+{
+    public class TextDocumentToHtml
+    {
+    }
+}

@@ -1,0 +1,3 @@
+namespace Ixnovia.Fuzzy.Reports.My
+{
+}
