@@ -1,0 +1,11 @@
+#!/bin/bash
+# Builds every project of BackEnd.sln and runs all tests under Mono, as the programs' users run them:
+# German culture (LANG=de_DE.UTF-8) and backslash paths (MONO_IOMAP=all).
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build BackEnd.sln -nologo -v q -clp:ErrorsOnly
+export LANG=de_DE.UTF-8 MONO_IOMAP=all
+runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+run=(mono "$runner" tests/CsTests/bin/Debug/net48/CsTests.dll tests/VbTests/bin/Debug/net48/VbTests.dll -parallel none "$@")
+if [ -z "${DISPLAY:-}" ] && command -v xvfb-run >/dev/null; then run=(xvfb-run -a "${run[@]}"); fi
+"${run[@]}"
