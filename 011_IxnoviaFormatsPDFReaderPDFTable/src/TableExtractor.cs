@@ -298,7 +298,7 @@ namespace Ixnovia.Formats.PDF.Reader.PDFTable
                 {
                     if (sequenceLine < seqLinePosition)
                     {
-                        if (currentLine.Index - 1 <= 0)
+                        if (currentLine.Index - 1 < 0)
                         {
                             continue;
                         }
