@@ -47,7 +47,7 @@ namespace Ixnovia.Model.Countries.Data
             Country cDE1 = new Country(dateMin, dateMax, "Deutschland", "DE", "DEU", "GER", "D", "DE", "EUR", true);
             countries.Add(cDE1);
 
-            Country cEE1 = new Country(dateMin, dateMax, "Estland", "EE", "EST", "ERI", "EST", "EE", "EUR", true);
+            Country cEE1 = new Country(dateMin, dateMax, "Estland", "EE", "EST", "EST", "EST", "EE", "EUR", true);
             countries.Add(cEE1);
 
             Country cEF1 = new Country(dateMin, dateMax, "Finnland", "FI", "FIN", "FIN", "FIN", "FI", "EUR", true);
@@ -143,7 +143,7 @@ namespace Ixnovia.Model.Countries.Data
             Country cAL1 = new Country(dateMin, dateMax, "Albanien", "AL", "ALB", "ALB", "AL", "", "ALL", false);
             countries.Add(cAL1);
 
-            Country cAG1 = new Country(dateMin, dateMax, "Algerien", "DZ", "DZA", "ALG", "AL", "DZ", "DZD", false);
+            Country cAG1 = new Country(dateMin, dateMax, "Algerien", "DZ", "DZA", "ALG", "DZ", "DZ", "DZD", false);
             countries.Add(cAG1);
 
             Country cAM1 = new Country(dateMin, dateMax, "Amerikanisch Ozeanien", "UM", "UMI", "", "", "", "USD", false);
@@ -281,10 +281,10 @@ namespace Ixnovia.Model.Countries.Data
             Country cFkl = new Country(new DateTime(2021, 1, 1), dateMax, "Falklandinseln", "FK", "FLK", "", "", "", "FKP", false);
             countries.Add(cFkl);
 
-            Country cFRO1 = new Country(dateMin, dateMax, "Färöer", "FO", "FRO", "FRO", "FO", "", "FKK", false);
+            Country cFRO1 = new Country(dateMin, dateMax, "Färöer", "FO", "FRO", "FRO", "FO", "", "DKK", false);
             countries.Add(cFRO1);
 
-            Country cFJI1 = new Country(dateMin, dateMax, "Fidschi", "FJ", "FJI", "FJ", "FJI", "", "FJ", false);
+            Country cFJI1 = new Country(dateMin, dateMax, "Fidschi", "FJ", "FJI", "FIJ", "FJI", "", "FJD", false);
             countries.Add(cFJI1);
 
             Country cPYF = new Country(dateMin, dateMax, "Französisch-Polynesien", "PF", "PYF", "", "", "", "XPF", false);
@@ -437,7 +437,7 @@ namespace Ixnovia.Model.Countries.Data
             Country cMY = new Country(dateMin, dateMax, "Malaysia", "MY", "MYS", "MYS", "MAL", "", "MYR", false);
             countries.Add(cMY);
 
-            Country cMV1 = new Country(dateMin, dateMax, "Malediven", "MV", "MDV", "MLI", "MV", "", "MVR", false);
+            Country cMV1 = new Country(dateMin, dateMax, "Malediven", "MV", "MDV", "MDV", "MV", "", "MVR", false);
             countries.Add(cMV1);
 
             Country cMW1 = new Country(dateMin, dateMax, "Malawi", "MW", "MWI", "MAW", "MW", "", "MWK", false);
@@ -491,7 +491,7 @@ namespace Ixnovia.Model.Countries.Data
             Country cNA1 = new Country(dateMin, dateMax, "Namibia", "NA", "NAM", "NAM", "NAM", "", "NAD", false);
             countries.Add(cNA1);
 
-            Country cNP1 = new Country(dateMin, dateMax, "Nepal", "NP", "NEP", "NEP", "NEP", "", "NPR", false);
+            Country cNP1 = new Country(dateMin, dateMax, "Nepal", "NP", "NPL", "NEP", "NEP", "", "NPR", false);
             countries.Add(cNP1);
 
             Country cNCL1 = new Country(dateMin, dateMax, "Neukaledonien", "NC", "NCL", "", "NCL", "", "XPF", false);
@@ -602,7 +602,7 @@ namespace Ixnovia.Model.Countries.Data
             Country cSR1 = new Country(dateMin, dateMax, "Suriname", "SR", "SUR", "SUR", "SME", "", "SRD", false);
             countries.Add(cSR1);
 
-            Country cLK = new Country(dateMin, dateMax, "Sri Lanka", "LK", "LAK", "SRI", "CL", "", "LK", false);
+            Country cLK = new Country(dateMin, dateMax, "Sri Lanka", "LK", "LKA", "SRI", "CL", "", "LKR", false);
             countries.Add(cLK);
 
             Country cSPM = new Country(dateMin, dateMax, "St. Piere und Miquelon", "PM", "SPM", "", "", "", "EUR", false);
@@ -680,7 +680,7 @@ namespace Ixnovia.Model.Countries.Data
             Country cVN1 = new Country(dateMin, dateMax, "Vietnam", "VN", "VNM", "VIE", "VN", "", "VND", false);
             countries.Add(cVN1);
 
-            Country cWLF = new Country(dateMin, dateMax, "Wallis und Futuna", "WF", "WLF", "WF", "", "", "XFP", false);
+            Country cWLF = new Country(dateMin, dateMax, "Wallis und Futuna", "WF", "WLF", "WF", "", "", "XPF", false);
             countries.Add(cWLF);
 
             Country cCTR1 = new Country(dateMin, dateMax, "Nordzypern", "#C", "CTR", "", "", "", "TRY", false);

@@ -364,7 +364,7 @@ namespace Ixnovia.Model.Countries.Data
       List<String> countries = new List<string>() { "NL" };
       List<VATRateInfo> vatRates = new List<VATRateInfo>()
       {
-        new VATRateInfo(VATRateInfo.EUVATTypes.Basic, Convert.ToDateTime("01.01.2001"), Convert.ToDateTime("30.09.2011"), 19),
+        new VATRateInfo(VATRateInfo.EUVATTypes.Basic, Convert.ToDateTime("01.01.2001"), Convert.ToDateTime("30.09.2012"), 19),
         new VATRateInfo(VATRateInfo.EUVATTypes.Reduced, Convert.ToDateTime("01.01.2001"), Convert.ToDateTime("31.12.2018"), 6),
         new VATRateInfo(VATRateInfo.EUVATTypes.Basic, Convert.ToDateTime("01.10.2012"), maxDate, 21),
         new VATRateInfo(VATRateInfo.EUVATTypes.Reduced, Convert.ToDateTime("01.01.2019"), maxDate, 9),

@@ -29,6 +29,7 @@ namespace Ixnovia.Model.Countries.Data
                 throw new ApplicationException(fullFileName + " is not a Json file. (Suffix must be .json.)");
             }
 
+            JsonContainer = null;
             try
             {
                 string jsonDataStringFileContent = File.ReadAllText(fullFileName, encoding);

@@ -24,7 +24,12 @@ namespace Ixnovia.Model.Countries
 			Reduced1 = 2,
 			Reduced2 = 3,
 			Normal = 4,
-			Intermediate = 5
+			Intermediate = 5,
+			ReducedSecondParking = 6,
+			Basic = Normal,
+			Reduced = Reduced1,
+			ReducedSecond = Reduced2,
+			Parking = Intermediate
 		}
 
 		public EUVATTypes VATType { get; set; }
