@@ -23,7 +23,7 @@ namespace Ixnovia.Report.Document
         /// </summary>
         public override string ToString()
         {
-            return _nl + "#### " + Value + _nl;
+            return _nl + "### " + Value + _nl;
         }
     }
 }

@@ -1,14 +1,15 @@
 using System;
 using System.Linq;
 using Ixnovia.Report.Document.Properties;
-using MigraDoc.DocumentObjectModel;
-using MigraDoc.DocumentObjectModel.Tables;
-using MigraDoc.Rendering;
-using PdfSharp.Pdf;
+using MigraDocCore.DocumentObjectModel;
+using MigraDocCore.DocumentObjectModel.Tables;
+using MigraDocCore.Rendering;
 
 
 namespace Ixnovia.Report.Document.Pdf
 {
+    using Document = MigraDocCore.DocumentObjectModel.Document;
+
     public class TextDocumentToPdf
     {
 
@@ -35,7 +36,7 @@ namespace Ixnovia.Report.Document.Pdf
             /// Create PDF with all content from TextDocument
             InsertData(document, source, styleParameter);
             
-            var renderer = new PdfDocumentRenderer(true, PdfFontEmbedding.Default)
+            var renderer = new PdfDocumentRenderer(true)
             {
                 Document = document
             };
@@ -202,7 +203,7 @@ namespace Ixnovia.Report.Document.Pdf
         private static void SetTextStyles(Style style, string name, int size, System.Drawing.Color color, bool bold, bool pageBreakBefore, int spaceBefore, int spaceAfter) {
             style.Font.Name = name;
             style.Font.Size = size;
-            style.Font.Color = new MigraDoc.DocumentObjectModel.Color(color.A, color.R, color.G, color.B);
+            style.Font.Color = new MigraDocCore.DocumentObjectModel.Color(color.A, color.R, color.G, color.B);
             style.Font.Bold = bold;
             style.ParagraphFormat.PageBreakBefore = pageBreakBefore;
             style.ParagraphFormat.SpaceBefore = spaceBefore;
