@@ -388,11 +388,11 @@ namespace Ixnovia.Strings
         private static DateTime Normalize3DigitDate(string dateEntry, int defaultYear)
         {
             DateTime value = new DateTime();
-            if (Convert.ToInt32(dateEntry.Substring(1, 1)) < 2 && Convert.ToInt32(dateEntry.Substring(0, 2)) > DateTime.DaysInMonth(defaultYear, Convert.ToInt32(dateEntry.Substring(1, 2))))
+            if (Convert.ToInt32(dateEntry.Substring(1, 2)) is >= 1 and <= 12 && Convert.ToInt32(dateEntry.Substring(0, 2)) > DateTime.DaysInMonth(defaultYear, Convert.ToInt32(dateEntry.Substring(1, 2))))
             {
                 value = new DateTime(defaultYear, Convert.ToInt32(dateEntry.Substring(1, 2)), Convert.ToInt32(dateEntry.Substring(0, 1)));
             }
-            else if (Convert.ToInt32(dateEntry.Substring(1, 1)) >= 2 || Convert.ToInt32(dateEntry.Substring(0, 1)) == 0)
+            else if (Convert.ToInt32(dateEntry.Substring(1, 2)) > 12 || Convert.ToInt32(dateEntry.Substring(0, 1)) == 0)
             {
                 value = new DateTime(defaultYear, Convert.ToInt32(dateEntry.Substring(2, 1)), Convert.ToInt32(dateEntry.Substring(0, 2)));
             }
@@ -1108,10 +1108,7 @@ namespace Ixnovia.Strings
                             if (minPos != Int32.MaxValue)
                             {
                                 string val = value.Substring(0, minPos);
-                                if (val.Length > 0)
-                                {
-                                    AddSplittedValue(resultList, val, removeEmptyValues, trimValues);
-                                }
+                                AddSplittedValue(resultList, val, removeEmptyValues, trimValues);
                                 if (returnSplitters)
                                 {
                                     resultList.Add(minSplitter);
