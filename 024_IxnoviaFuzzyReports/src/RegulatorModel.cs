@@ -6,7 +6,7 @@ namespace Ixnovia.Fuzzy.Reports
 	{
 		public List<Explanation> Explanations { get; set; }
 		public Regulator Regulator { get; set; }
-		public List<Variable> InputValues { get; set; }
+		public Dictionary<string, Variable> InputValues { get; set; }
 
 		public string GetXPoints(PointSet ps)
 		{

@@ -40,12 +40,12 @@ namespace Ixnovia.Fuzzy.Reports
 			_IsRunning = true;
 		}
 
-		public string CreateReport(List<Explanation> explanations, Regulator reg, List<Variable> inputValues)
+		public string CreateReport(List<Explanation> explanations, Regulator reg, Dictionary<string, Variable> inputValues)
 		{
 			string templatesPath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates");
 			string template = File.ReadAllText(Path.Combine(templatesPath, "Regulator.html"));
 			RegulatorModel model = new RegulatorModel { Explanations = explanations, InputValues = inputValues, Regulator = reg };
-			string result = Engine.Razor.RunCompile(template, "regulator", null, model);
+			string result = Razor.Parse(template, model, "regulator");
 			string outputFile = Path.GetTempFileName().Replace(".tmp", ".html");
 			File.WriteAllText(outputFile, result);
 
@@ -63,7 +63,7 @@ namespace Ixnovia.Fuzzy.Reports
 				Xs = string.Join(",", ps.Points.Select(point => point.X.ToString(System.Globalization.CultureInfo.InvariantCulture)).ToArray()),
 				Ys = string.Join(",", ps.Points.Select(point => point.Y.ToString(System.Globalization.CultureInfo.InvariantCulture)).ToArray())
 			};
-			string result = Engine.Razor.RunCompile(template, "fuzzySet", null, model);
+			string result = Razor.Parse(template, model, "fuzzySet");
 			string outputFile = Path.GetTempFileName().Replace(".tmp", ".html");
 			File.WriteAllText(outputFile, result);
 
@@ -81,7 +81,7 @@ namespace Ixnovia.Fuzzy.Reports
 				Ys = string.Join(",", fs.Points.Select(point => point.Y.ToString(System.Globalization.CultureInfo.InvariantCulture)).ToArray()),
 				CurrentX = currentValue.ToString(System.Globalization.CultureInfo.InvariantCulture)
 			};
-			string result = Engine.Razor.RunCompile(template, "fuzzySetWithValue", null, model);
+			string result = Razor.Parse(template, model, "fuzzySetWithValue");
 			string outputFile = Path.GetTempFileName().Replace(".tmp", ".html");
 			File.WriteAllText(outputFile, result);
 

@@ -223,7 +223,7 @@ Imports System.Xml
 
         Dim inputsList As List(Of Variable) = GetInputs()
         For Each var As Variable In inputsList
-            If Not inputVars.ContainsKey(var.Name) Then Throw New InputVariableException("Die Eingangsvariable " & var.Description & " wurde nicht an den Fuzzyregler übergeben.", var.Description, inputsList)
+            If Not inputVars.ContainsKey(var.Name) Then Throw New InputVariableException("Die Eingangsvariable " & var.Name & " wurde nicht an den Fuzzyregler übergeben.", var.Name, inputsList)
         Next
         Return valid
     End Function
