@@ -282,13 +282,16 @@ namespace Ixnovia.DateTime
             return GetNISTTime(0, 0);
         }
 
+        // The host names GetNISTTime queries in turn; null (the default) means the NIST time servers.
+        public static string[] NISTTimeServers { get; set; }
+
         // GetNISTTime with port and timeout parameters
         public static System.DateTime GetNISTTime(int port, int timeOut)
         {
             System.DateTime dt = new System.DateTime();
             System.DateTime dtDateTimeBlank = new System.DateTime();
 
-            string[] TIMESERVERS = { 
+            string[] TIMESERVERS = NISTTimeServers ?? new[] { 
             "time-a.nist.gov",
             "time-b.nist.gov",
             "time.nist.gov",
@@ -380,13 +383,12 @@ namespace Ixnovia.DateTime
                     {
                         break;
                     }
-
-                    errMsg += "---------------------------------------------------------------------------------------------\r\n" + errorSub;
                 }
                 catch (System.Exception exception1)
                 {
                     errorSub += "\r\nUnexpected exception error\r\n" + exception1.Message;
                 }
+                errMsg += "---------------------------------------------------------------------------------------------\r\n" + errorSub;
             }
             if (dt == dtDateTimeBlank)
             {

@@ -185,10 +185,9 @@ Public Class SftpClient
 
     Private Function DownloadFile(client As Renci.SshNet.SftpClient, fileToDownload As SftpFile) As String
         Dim _targetFilename As String = Path.Combine(DownloadDirectory, fileToDownload.Name)
-        Using _stream As Stream = File.OpenWrite(_targetFilename)
-            ' Joins RemoteDirectory and the name with a single slash, so "/in" or "/in/" with
-            ' "a.csv" both give "/in/a.csv".
-            client.DownloadFile(RemoteDirectory & If(RemoteDirectory.EndsWith("/"), "", "/") & fileToDownload.Name, _stream)
+        Using _stream As Stream = File.Create(_targetFilename)
+            ' FullName is the server's absolute path of the file, also for a relative RemoteDirectory.
+            client.DownloadFile(fileToDownload.FullName, _stream)
         End Using
         ' Runs after the Using block has closed the stream, so the final write cannot
         ' overwrite these timestamps. Both are set to the remote last-write time.
