@@ -184,6 +184,19 @@ Public Class PayPalClient
         End Get
     End Property
 
+    ''' <summary>
+    ''' Adresse des SOAP-Dienstes, Standard ist PayPals Live-Endpunkt. Eine http-Adresse (etwa ein lokaler
+    ''' Stand-in) braucht eine Bindung ohne Transportsicherheit (Konstruktor mit BasicHttpBinding).
+    ''' </summary>
+    Public Property PayPalEndpoint As String
+        Get
+            Return _endPointAddress.Uri.ToString
+        End Get
+        Set(value As String)
+            _endPointAddress = New EndpointAddress(value)
+        End Set
+    End Property
+
 
     Friend ReadOnly Property SupportedVersions As String()
         Get

@@ -83,8 +83,8 @@ Public Class PayPalTransactionItem
 
         'Massendaten
         _nativeTransaction = nativeTransaction
-        ' Details must not be Nothing. ParentTransactionID, Receiver and InvoiceID read through it
-        ' while the mapping is built.
+        ' Details are Nothing when PayPal knows none (tolerated error 10004). ParentTransactionID,
+        ' Receiver and InvoiceID are then empty.
         _details = details
 
         'Berechnete Daten
@@ -128,6 +128,8 @@ Public Class PayPalTransactionItem
             .Add("Bonus", "Aktualisierung")
             .Add("Failed Transfer", "Rückbuchung ACH-Gutschrift")
             .Add("Cash Back Bonus", "Bonus für Debit Card-Cashback")
+            .Add("Pending Balance Payment", "Zahlung aus ausstehendem Guthaben")
+            .Add("Pending Balance", "Ausstehendes Guthaben")
 
 
         End With
@@ -236,19 +238,19 @@ Public Class PayPalTransactionItem
 
     Public ReadOnly Property ParentTransactionID As String
         Get
-            Return Details.PaymentInfo.ParentTransactionID
+            Return Details?.PaymentInfo?.ParentTransactionID
         End Get
     End Property
 
     Public ReadOnly Property Receiver As String
         Get
-            Return Details.ReceiverInfo.Receiver
+            Return Details?.ReceiverInfo?.Receiver
         End Get
     End Property
 
     Public ReadOnly Property InvoiceID As String
         Get
-            Return Details.PaymentItemInfo.InvoiceID
+            Return Details?.PaymentItemInfo?.InvoiceID
         End Get
     End Property
 
