@@ -18,8 +18,9 @@ namespace Ixnovia.Company.Klarna.Communicator
 
         private const string ApiDateTimeFormat = "yyyy-MM-dd";
 
-        public readonly string BaseUrl;
-        public readonly string TestBaseUrl;
+        // Base addresses of the API: Klarna's unless the constructor with isKlarnaAPI chooses; settable, e.g. for a local stand-in.
+        public string BaseUrl = KlarnaBaseUrl;
+        public string TestBaseUrl = KlarnaTestBaseUrl;
 
         public List<string> CSVFullFileNames { get; private set; } = new List<string>();
 

@@ -17,7 +17,10 @@ namespace Ixnovia.Company.Real.Communicator
     /// </summary>
     public class Communicator
     {
-        private const string BaseUrl = "https://www.kaufland.de/api/v1/";
+        /// <summary>
+        /// Base address of the API, e.g. to reach a local stand-in; the report files lie at ../../report_files/ from it.
+        /// </summary>
+        public string BaseUrl { get; set; } = "https://www.kaufland.de/api/v1/";
         
         /// <summary>
         /// Kaufland expects dates in a format like 2021-10-05 20:00:00
@@ -91,7 +94,7 @@ namespace Ixnovia.Company.Real.Communicator
                 }
                 else
                 {
-                    throw new ApplicationException(Resources.errorNoAPIConnection);
+                    throw new ApplicationException(string.Format(Resources.errorNoAPIConnection, ""));
                 }
             }
 
@@ -291,7 +294,7 @@ namespace Ixnovia.Company.Real.Communicator
 
                 // Check if there is a fitting saved report with status done.
                 report = reports.Where(candidate => candidate.Status == "done" &&
-                                                    candidate.URL.Contains("https://www.kaufland.de/report_files/21877416/report_booking_gmu_") &&
+                                                    candidate.URL.Contains(new Uri(new Uri(BaseUrl), "../../report_files/21877416/report_booking_gmu_").AbsoluteUri) &&
                                                     candidate.Params[0].Value.Contains(timeStampFrom) &&
                                                     candidate.Params[0].Value.Contains(timeStampTo)).LastOrDefault();
 
