@@ -21,13 +21,13 @@ namespace Ixnovia.Company.Datev.DCO.Communicator
 
         #endregion
 
-        #region Private Constants
+        #region Public Settings
 
-        private const string DatevApiUrl = @"https://api.datev.de";
-        private const string SandboxApiUrl = @"https://sandbox-api.datev.de";
+        public static string DatevApiUrl { get; set; } = @"https://api.datev.de";
+        public static string SandboxApiUrl { get; set; } = @"https://sandbox-api.datev.de";
 
-        private const string DatevOpenIdAuthorityUrl = @"https://login.datev.de/openid";
-        private const string SandboxOpenIdAuthorityUrl = @"https://login.datev.de/openidsandbox";
+        public static string DatevOpenIdAuthorityUrl { get; set; } = @"https://login.datev.de/openid";
+        public static string SandboxOpenIdAuthorityUrl { get; set; } = @"https://login.datev.de/openidsandbox";
 
         #endregion
 

@@ -46,7 +46,16 @@ namespace Ixnovia.Company.Datev.DCO.Communicator
         {
             if (!response.IsSuccessStatusCode)
             {
-                var apiError = JsonConvert.DeserializeObject<DcoErrorMessage>(response.Content.ReadAsStringAsync().Result);
+                var body = response.Content.ReadAsStringAsync().Result;
+                DcoErrorMessage apiError;
+                try
+                {
+                    apiError = JsonConvert.DeserializeObject<DcoErrorMessage>(body);
+                }
+                catch (JsonException)
+                {
+                    apiError = new DcoErrorMessage { ErrorDescription = body };
+                }
 
                 var status = $"{(int)response.StatusCode} {response.StatusCode}";
                 var request = $"{response.RequestMessage.Method} {response.RequestMessage.RequestUri}";

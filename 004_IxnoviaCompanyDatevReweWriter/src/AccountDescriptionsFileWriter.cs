@@ -12,8 +12,8 @@ namespace Ixnovia.Company.Datev.Rewe.Writer
         {
             // accountNo
             CSVModelMapping accountNoMapping = new CSVModelMapping("Konto", "AccountNo");
-            AddFieldVersionInfo(accountNoMapping, CSVFileFormatVersion.v5_10, 2, 1, Model.V2.DatevCSVFieldType.Number);
-            AddFieldVersionInfo(accountNoMapping, CSVFileFormatVersion.v7_00, 2, 1, Model.V2.DatevCSVFieldType.Number);
+            AddFieldVersionInfo(accountNoMapping, CSVFileFormatVersion.v5_10, 2, 1, DatevCSVFieldType.Number);
+            AddFieldVersionInfo(accountNoMapping, CSVFileFormatVersion.v7_00, 2, 1, DatevCSVFieldType.Number);
             CSVModelMappings.Add(accountNoMapping);
 
             // Caption

@@ -163,7 +163,7 @@ namespace Ixnovia.Company.Datev.Rewe.Writer
             AddFieldVersionInfo(cSVModelMapping, CSVFileFormatVersion.v7_00, 5, 27, DatevCSVFieldType.Date);
             this.CSVModelMappings.Add(cSVModelMapping);
 
-            cSVModelMapping = new CSVModelMapping("Adresse Gültig bis", nameof(BusinessPartner.ValidFrom));
+            cSVModelMapping = new CSVModelMapping("Adresse Gültig bis", nameof(BusinessPartner.ValidTo));
             AddFieldVersionInfo(cSVModelMapping, CSVFileFormatVersion.v5_10, 4, 28, DatevCSVFieldType.Date);
             AddFieldVersionInfo(cSVModelMapping, CSVFileFormatVersion.v7_00, 5, 28, DatevCSVFieldType.Date);
             this.CSVModelMappings.Add(cSVModelMapping);
@@ -614,7 +614,7 @@ namespace Ixnovia.Company.Datev.Rewe.Writer
             AddFieldVersionInfo(cSVModelMapping, CSVFileFormatVersion.v7_00, 5, 250);
             this.CSVModelMappings.Add(cSVModelMapping);
 
-            cSVModelMapping = new CSVModelMapping("Mahnfrist 1", nameof(BusinessPartner.DunningPeriodDays2));
+            cSVModelMapping = new CSVModelMapping("Mahnfrist 1", nameof(BusinessPartner.DunningPeriodDays1));
             AddFieldVersionInfo(cSVModelMapping, CSVFileFormatVersion.v7_00, 5, 251, DatevCSVFieldType.Number);
             this.CSVModelMappings.Add(cSVModelMapping);
 
@@ -858,7 +858,7 @@ namespace Ixnovia.Company.Datev.Rewe.Writer
                     }
                     if (cSVFieldInfo.CSVFieldName.Contains("Gültig bis"))
                     {
-                        fieldValue = bank.ValidFrom;
+                        fieldValue = bank.ValidTo;
                     }
                     csvValue = GetCSVValue(fieldValue, cSVFieldInfo.CSVFieldType);
 
