@@ -38,7 +38,7 @@ Public Class Invc
         ' separator, so that part can still vary by machine.
         result.AppendLine($"IDt        (InvoiceDate)                 = {Hdr.IDt:dd.MM.yyy HH:mm:ss}")
         result.AppendLine($"PrvINo     (PreviousInvoiceNo)           = {Hdr.PrvINo}")
-        result.AppendLine($"PrvIDt     (PreviousInvoiceDate)         = {Hdr.IDt:dd.MM.yyy HH:mm:ss}")
+        result.AppendLine($"PrvIDt     (PreviousInvoiceDate)         = {Hdr.PrvIDt:dd.MM.yyy HH:mm:ss}")
         result.AppendLine($"ODt        (OrderDate)                   = {Hdr.ODt:dd.MM.yyy HH:mm:ss}")
         ' Interpolation formats with the current culture. An amount of 12.5 may print as
         ' "12,5", so this text is for reading, not for parsing back.
