@@ -136,8 +136,8 @@ Friend Class QueryProvider
                     "WHERE tRechnung.kRechnung BETWEEN @MinOrderPrimaryKey And @MaxOrderPrimaryKey " & _
                     " AND tVersand.cIdentCode <> '' " & _
                     "ORDER BY tRechnung.kRechnung"
-                queryParams.Add(QueryParams.MinOrderPrimaryKey)
-                queryParams.Add(QueryParams.MaxOrderPrimaryKey)
+                queryParams.Add(JTL.Connector.QueryParams.MinOrderPrimaryKey)
+                queryParams.Add(JTL.Connector.QueryParams.MaxOrderPrimaryKey)
 
             Case QueryTypes.Companies
                 ' Takes no parameters, so NeededParams stays empty.
@@ -150,9 +150,9 @@ Friend Class QueryProvider
                 ' @CompanyIDs is matched with LIKE '%,' + kFirma + ',%', so it must be a comma
                 ' list with a comma at both ends. ",1,3," selects companies 1 and 3, "1,3" selects
                 ' neither, and ",13," does not select 3.
-                queryParams.Add(QueryParams.InvoiceDateFrom)
-                queryParams.Add(QueryParams.InvoiceDateTo)
-                queryParams.Add(QueryParams.CompanyIDs)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateFrom)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateTo)
+                queryParams.Add(JTL.Connector.QueryParams.CompanyIDs)
 
                 ' The order is picked as MAX(kAuftrag) over the invoice's positions, so each
                 ' invoice gives at most one header row even when its positions belong to several
@@ -314,9 +314,9 @@ AND tRechnung.dErstellt >= @DateFrom AND tRechnung.dErstellt < @DateTo AND tRech
 ORDER BY vAuftrag.kShop, tRechnung.kKunde, vAuftrag.cAuftragsNr, tRechnung.cRechnungsNr, tRechnung.dErstellt           "
 
             Case QueryTypes.InvoicesNreiPositions
-                queryParams.Add(QueryParams.InvoiceDateFrom)
-                queryParams.Add(QueryParams.InvoiceDateTo)
-                queryParams.Add(QueryParams.CompanyIDs)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateFrom)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateTo)
+                queryParams.Add(JTL.Connector.QueryParams.CompanyIDs)
 
                 ' The CTE computes the factors. Example with fVKNetto 10, fAnzahl 2, fMwSt 19 and
                 ' fRabatt 10: fVKNettoPos 20, fMwstFaktor 1.19, fRabattFaktor 0.9, GrossAmount
@@ -375,9 +375,9 @@ AND tRechnung.dErstellt >= @DateFrom AND tRechnung.dErstellt < @DateTo
 ORDER BY tRechnung.kRechnung, tRechnungPosition2.kRechnungPosition                                                         "
 
             Case QueryTypes.InvoicesNreiPaymentInfos
-                queryParams.Add(QueryParams.InvoiceDateFrom)
-                queryParams.Add(QueryParams.InvoiceDateTo)
-                queryParams.Add(QueryParams.CompanyIDs)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateFrom)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateTo)
+                queryParams.Add(JTL.Connector.QueryParams.CompanyIDs)
                 ' Only payments with fBetrag >= 0 are joined. Each payment gives its own row, and
                 ' an invoice without payments still gives one row with NULL payment columns. The
                 ' payment type is the invoice's kZahlungsart when it is non-zero, otherwise the
@@ -427,9 +427,9 @@ ORDER BY tRechnung.kRechnung, tZahlungsart.kZahlungsart, tZahlung.kZahlung      
 #Region "Gutschriftsabruf"
 
             Case QueryTypes.CreditNotesNreiHeader
-                queryParams.Add(QueryParams.InvoiceDateFrom)
-                queryParams.Add(QueryParams.InvoiceDateTo)
-                queryParams.Add(QueryParams.CompanyIDs)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateFrom)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateTo)
+                queryParams.Add(JTL.Connector.QueryParams.CompanyIDs)
                 ' Credit notes are filtered on tGutschrift.kFirma directly, not through
                 ' tFirmaHistory as invoices are. Most address columns switch on the date of the
                 ' referenced invoice, but CustomerNo and VATID switch on the credit note's own
@@ -553,9 +553,9 @@ AND tGutschrift.kPlattform <> 7
 ORDER BY vAuftrag.kShop, tGutschrift.kKunde, vAuftrag.cAuftragsNr, tGutschrift.cGutschriftNr, tGutschrift.dErstellt   "
 
             Case QueryTypes.CreditNotesNreiPositions
-                queryParams.Add(QueryParams.InvoiceDateFrom)
-                queryParams.Add(QueryParams.InvoiceDateTo)
-                queryParams.Add(QueryParams.CompanyIDs)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateFrom)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateTo)
+                queryParams.Add(JTL.Connector.QueryParams.CompanyIDs)
 
                 ' The arithmetic is the same as for invoice positions, but amounts and quantity
                 ' are negated. The invoice example position would give GrossAmount -21.42,
@@ -611,9 +611,9 @@ WHERE @CompanyIDs LIKE CONCAT('%,', tGutschrift.kFirma, ',%') AND tGutschrift.dE
 ORDER BY tGutschrift.kGutschrift, tGutschriftPos2.kGutschriftPos                                                       "
 
             Case QueryTypes.CreditNotesNreiPaymentInfos
-                queryParams.Add(QueryParams.InvoiceDateFrom)
-                queryParams.Add(QueryParams.InvoiceDateTo)
-                queryParams.Add(QueryParams.CompanyIDs)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateFrom)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateTo)
+                queryParams.Add(JTL.Connector.QueryParams.CompanyIDs)
                 ' Only payments with fBetrag <= 0 are taken, matched either by the credit note or
                 ' by the order behind the referenced invoice. A zero payment can therefore appear
                 ' both here and in the invoice payment query. The ISNULL defaults -1 and -2
@@ -713,9 +713,9 @@ ORDER BY tGutschrift.kGutschrift, tZahlungsart.kZahlungsart, tZahlung.kZahlung  
                 bFound = True
 
             Case QueryTypes.InvoicesNreiHeader
-                queryParams.Add(QueryParams.InvoiceDateFrom)
-                queryParams.Add(QueryParams.InvoiceDateTo)
-                queryParams.Add(QueryParams.CompanyIDs)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateFrom)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateTo)
+                queryParams.Add(JTL.Connector.QueryParams.CompanyIDs)
                 ' Same shape as the 1.6.8 header, with three changes. First, the order comes from
                 ' tAuftragRechnung, so an invoice linked to several orders gives one row per
                 ' order. Second, address, customer-number and VAT columns switch on
@@ -885,9 +885,9 @@ ORDER BY vAuftrag.kShop, tRechnung.kKunde, vAuftrag.cAuftragsNr, tRechnung.cRech
 
             Case QueryTypes.ExternalDocumentsNreiHeader
 
-                queryParams.Add(QueryParams.InvoiceDateFrom)
-                queryParams.Add(QueryParams.InvoiceDateTo)
-                queryParams.Add(QueryParams.CompanyIDs)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateFrom)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateTo)
+                queryParams.Add(JTL.Connector.QueryParams.CompanyIDs)
                 ' Only this query goes through String.Format, so its ODBC date literal needs
                 ' doubled braces; a single brace would make String.Format throw a FormatException.
                 ' {0} receives _ExternalDocTypesToIgnore joined with ", ", giving for example NOT
@@ -1006,9 +1006,9 @@ ORDER BY vAuftrag.kShop, tRechnung.kKunde, vAuftrag.cAuftragsNr, tRechnung.cRech
 
 
             Case QueryTypes.ExternalDocumentsNreiPositions
-                queryParams.Add(QueryParams.InvoiceDateFrom)
-                queryParams.Add(QueryParams.InvoiceDateTo)
-                queryParams.Add(QueryParams.CompanyIDs)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateFrom)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateTo)
+                queryParams.Add(JTL.Connector.QueryParams.CompanyIDs)
 
                 ' Joins every transaction of the document, not only the first one used by the
                 ' header query. It applies neither the document-type exclusion nor the order-date
@@ -1065,9 +1065,9 @@ ORDER BY vAuftrag.kShop, tRechnung.kKunde, vAuftrag.cAuftragsNr, tRechnung.cRech
                 "
 
             Case QueryTypes.ExternalDocumentsNreiPaymentInfos
-                queryParams.Add(QueryParams.InvoiceDateFrom)
-                queryParams.Add(QueryParams.InvoiceDateTo)
-                queryParams.Add(QueryParams.CompanyIDs)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateFrom)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateTo)
+                queryParams.Add(JTL.Connector.QueryParams.CompanyIDs)
                 ' Payments are found through the orders of the document's positions, via
                 ' kAuftragPosition. A document whose positions span several orders gets the
                 ' payments of all of them. There is no sign filter on fBetrag. PmI_PTNo7 falls
@@ -1124,8 +1124,8 @@ ORDER BY vAuftrag.kShop, tRechnung.kKunde, vAuftrag.cAuftragsNr, tRechnung.cRech
                 "
 
             Case QueryTypes.ExternalDocumentsTrackingNumbers
-                queryParams.Add(QueryParams.MinOrderPrimaryKey)
-                queryParams.Add(QueryParams.MaxOrderPrimaryKey)
+                queryParams.Add(JTL.Connector.QueryParams.MinOrderPrimaryKey)
+                queryParams.Add(JTL.Connector.QueryParams.MaxOrderPrimaryKey)
 
                 ' DISTINCT is needed because several positions of one order reach the same
                 ' delivery notes and would repeat each tracking code. The key range on
@@ -1191,9 +1191,9 @@ ORDER BY vAuftrag.kShop, tRechnung.kKunde, vAuftrag.cAuftragsNr, tRechnung.cRech
                 bFound = True
 
             Case QueryTypes.InvoicesNreiHeader
-                queryParams.Add(QueryParams.InvoiceDateFrom)
-                queryParams.Add(QueryParams.InvoiceDateTo)
-                queryParams.Add(QueryParams.CompanyIDs)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateFrom)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateTo)
+                queryParams.Add(JTL.Connector.QueryParams.CompanyIDs)
                 ' Same as the 1.6.30 query, except that from the key date on the VAT ID comes from
                 ' vRechnungRechnungsadresse.cUstId instead of tRechnung.cKundeUstId.
                 sqlQuery = "SELECT
@@ -1317,9 +1317,9 @@ AND tRechnung.nIstEntwurf = 0 AND tRechnung.nIstProforma = 0
 ORDER BY vAuftrag.kShop, tRechnung.kKunde, vAuftrag.cAuftragsNr, tRechnung.cRechnungsNr, tRechnung.dErstellt           "
 
             Case QueryTypes.InvoicesNreiPaymentInfos
-                queryParams.Add(QueryParams.InvoiceDateFrom)
-                queryParams.Add(QueryParams.InvoiceDateTo)
-                queryParams.Add(QueryParams.CompanyIDs)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateFrom)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateTo)
+                queryParams.Add(JTL.Connector.QueryParams.CompanyIDs)
                 ' Same as the 1.6.8 invoice payment query, except that PmI_PTNo12 comes from
                 ' tZahlungsabgleichKonto, reached through the transaction's
                 ' kZahlungsabgleichKonto.
@@ -1365,9 +1365,9 @@ ORDER BY tRechnung.kRechnung, tZahlungsart.kZahlungsart, tZahlung.kZahlung      
 #Region "Gutschriftsabruf"
 
             Case QueryTypes.CreditNotesNreiHeader
-                queryParams.Add(QueryParams.InvoiceDateFrom)
-                queryParams.Add(QueryParams.InvoiceDateTo)
-                queryParams.Add(QueryParams.CompanyIDs)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateFrom)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateTo)
+                queryParams.Add(JTL.Connector.QueryParams.CompanyIDs)
                 ' Same as the 1.6.8 credit-note header, except that from the key date on the VAT
                 ' ID comes from vRechnungRechnungsadresse.cUstId.
                 sqlQuery = "SELECT                                                                                                               
@@ -1483,9 +1483,9 @@ AND tGutschrift.kPlattform <> 7
 ORDER BY vAuftrag.kShop, tGutschrift.kKunde, vAuftrag.cAuftragsNr, tGutschrift.cGutschriftNr, tGutschrift.dErstellt   "
 
             Case QueryTypes.CreditNotesNreiPaymentInfos
-                queryParams.Add(QueryParams.InvoiceDateFrom)
-                queryParams.Add(QueryParams.InvoiceDateTo)
-                queryParams.Add(QueryParams.CompanyIDs)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateFrom)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateTo)
+                queryParams.Add(JTL.Connector.QueryParams.CompanyIDs)
                 ' Same as the 1.6.8 credit-note payment query, except that PmI_PTNo12 comes from
                 ' tZahlungsabgleichKonto.
                 sqlQuery = "SELECT                                                                                                                                                                                       
@@ -1536,9 +1536,9 @@ ORDER BY tGutschrift.kGutschrift, tZahlungsart.kZahlungsart, tZahlung.kZahlung  
 #Region "ExternalDocuments"
 
             Case QueryTypes.ExternalDocumentsNreiPaymentInfos
-                queryParams.Add(QueryParams.InvoiceDateFrom)
-                queryParams.Add(QueryParams.InvoiceDateTo)
-                queryParams.Add(QueryParams.CompanyIDs)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateFrom)
+                queryParams.Add(JTL.Connector.QueryParams.InvoiceDateTo)
+                queryParams.Add(JTL.Connector.QueryParams.CompanyIDs)
 
                 ' Same as the 1.10.8 external payment query, except that PmI_PTNo12 comes from
                 ' tZahlungsabgleichKonto.
@@ -1625,9 +1625,9 @@ ORDER BY tGutschrift.kGutschrift, tZahlungsart.kZahlungsart, tZahlung.kZahlung  
         ' The fragment has to start with the comma that separates it from PmI_PTNo13, because the
         ' callers put no comma after that column. On older servers the returned text is a bare SQL
         ' comment with no line break. It therefore comments out the rest of its line, "AS
-        ' PmI_PTNo14" included, and PmI_PTNo13 stays the last column. The test compares strings
-        ' character by character: "15.0.2000" passes and "13.0.5026" does not.
-        If _SqlServerVersion >= "14." Then
+        ' PmI_PTNo14" included, and PmI_PTNo13 stays the last column. The test compares the
+        ' major version as a number: "15.00.2000" passes, "13.00.5026" and "9.00.1399" do not.
+        If Version.Parse(_SqlServerVersion).Major >= 14 Then
             ' STRING_AGG with WITHIN GROUP exists only from SQL Server major version 14. Values
             ' are joined in attribute-key order and wrapped in semicolons, so attributes "A" and
             ' "B" give ";A;B;". An order without attributes gives NULL, because STRING_AGG over no

@@ -13,7 +13,7 @@ Public Class Hdr
     Public Property SSN As String
     Public Property SSOID As String
     Public Property CC As String
-    Public Property DN As Long
+    Public Property DN As Integer
     Public Property CNo As String
     Public Property CGrp As String
     Public Property INo As String
