@@ -3,7 +3,7 @@ Option Infer On
 
 Imports System.IO
 Imports System.Runtime.InteropServices
-Imports Ixnovia.Universal
+Imports ixnoviaUniversal
 Imports excel = Microsoft.Office.Interop.Excel
 
 ''' <summary>
