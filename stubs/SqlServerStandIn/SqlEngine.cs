@@ -670,9 +670,6 @@ namespace SqlServerStandIn
         /// <summary>The rows of a query, or null for a statement without result.</summary>
         internal ResultSet Execute(Statement statement) => statement.Query == null ? null : Run(statement.Query, null);
 
-        /// <summary>Parses and runs a batch; returns the result of its last query.</summary>
-        public ResultSet ExecuteQuery(string sql) => Parse(sql).Select(Execute).LastOrDefault(r => r != null);
-
         #region Queries
 
         private ResultSet Run(Query q, Context outer)
@@ -1452,7 +1449,7 @@ namespace SqlServerStandIn
                     {
                         if (b.Op == "AND" || b.Op == "OR" || b.Op.IndexOfAny(new[] { '=', '<', '>' }) >= 0) return "bit";
                         string left = TypeOf(b.Left, c), right = TypeOf(b.Right, c);
-                        if (b.Op == "+" && left == "nvarchar" && right == "nvarchar") return "nvarchar";
+                        if (b.Op == "+" && (left ?? "nvarchar") == "nvarchar" && (right ?? "nvarchar") == "nvarchar") return "nvarchar";
                         if (left == "datetime" || left == "datetime2" || left == "date") return left;
                         string t = Highest(left, right);
                         return t == "bit" || t == "nvarchar" ? "int" : t;

@@ -497,7 +497,9 @@ namespace SqlServerStandIn
                     break;
                 case "decimal":
                     decimal d = decimal.Round(Convert.ToDecimal(value), scale, MidpointRounding.AwayFromZero);
-                    var magnitude = BigInteger.Abs(new BigInteger(d * Pow10(scale)));
+                    int[] bits = decimal.GetBits(d);
+                    var magnitude = ((new BigInteger((uint)bits[2]) << 64) | (new BigInteger((uint)bits[1]) << 32) | (uint)bits[0])
+                                    * BigInteger.Pow(10, scale - ((bits[3] >> 16) & 0xFF));
                     var bytes = new byte[16];
                     var raw = magnitude.ToByteArray();
                     Array.Copy(raw, bytes, Math.Min(raw.Length, 16));
@@ -533,13 +535,6 @@ namespace SqlServerStandIn
         {
             int days = (value.Date - DateTime.MinValue).Days;
             w.Write((byte)days); w.Write((byte)(days >> 8)); w.Write((byte)(days >> 16));
-        }
-
-        private static decimal Pow10(int n)
-        {
-            decimal r = 1;
-            for (int i = 0; i < n; i++) r *= 10;
-            return r;
         }
 
         #endregion
