@@ -32,8 +32,8 @@ namespace WebStandIn
         /// <summary>http://127.0.0.1:port/ (ends with a slash).</summary>
         public string BaseAddress => "http://127.0.0.1:" + Port + "/";
 
-        /// <summary>The folder of the data files (Data/ beside the assembly).</summary>
-        public static string DataFolder => Path.Combine(Path.GetDirectoryName(typeof(WebServer).Assembly.Location), "Data");
+        /// <summary>The folder of the data files (Data/ beside the assembly; its code base, not a shadow copy).</summary>
+        public static string DataFolder => Path.Combine(Path.GetDirectoryName(new Uri(typeof(WebServer).Assembly.CodeBase).LocalPath), "Data");
 
         private WebServer(int port)
         {

@@ -21,10 +21,11 @@ namespace Ixnovia.Company.EBay.Connector
     /// </summary>
     public class EBayApiClient
     {
-        private const string EBayApiUrl = "https://api.ebay.com";
-        private const string SandboxApiUrl = "https://api.sandbox.ebay.com";
-        private const string EBayApizUrl = "https://apiz.ebay.com";
-        private const string SandboxApizUrl = "https://apiz.sandbox.ebay.com";
+        // Base addresses of the eBay APIs (settings; the defaults are eBay's own, the token address is the OAuthEnvironment's)
+        public static string EBayApiUrl { get; set; } = "https://api.ebay.com";
+        public static string SandboxApiUrl { get; set; } = "https://api.sandbox.ebay.com";
+        public static string EBayApizUrl { get; set; } = "https://apiz.ebay.com";
+        public static string SandboxApizUrl { get; set; } = "https://apiz.sandbox.ebay.com";
         private const int MaxBlockSize = 1000;
         private readonly string _baseUrl;
         private readonly string _basezUrl;
@@ -326,15 +327,14 @@ namespace Ixnovia.Company.EBay.Connector
         private async Task<List<Transaction>> ParseTransactionValues(DateTime reportsSince, DateTime reportsUntil, int offset = 0)
         {
             var transactions = new List<Transaction>();
-            var result = await GetPayouts(reportsSince, reportsUntil);
-            var payoutsObject = JObject.Parse(result);
-            foreach (var payout in payoutsObject["payouts"])
+            foreach (var payout in await ParsePayoutValues(reportsSince, reportsUntil))
             {
-                var payoutId = payout["payoutId"]?.ToString();
-                var transactionResult = await GetTransactions(payoutId);
-                var transactionObject = JObject.Parse(transactionResult);
+                var payoutId = payout.PayoutId;
+                var transactionOffset = offset;
+                JObject transactionObject;
                 do
                 {
+                    transactionObject = JObject.Parse(await GetTransactions(payoutId, transactionOffset));
                     foreach (var transactionToken in transactionObject["transactions"])
                     {
                         try
@@ -440,10 +440,10 @@ namespace Ixnovia.Company.EBay.Connector
                                 transaction.HighItemNotAsDescribedFeeSum = totalHighFeeSum;
                                 transaction.FixedFeeSum = totalFreeFileSum;
                                 transaction.OtherFeesSum = totalOtherFeeSum;
-                                if (transactionOfToken.ContainsKey("references"))
-                                {
-                                    transaction.References = transactionOfToken["references"].ToObject<List<Reference>>();
-                                }
+                            }
+                            if (transactionOfToken.ContainsKey("references"))
+                            {
+                                transaction.References = transactionOfToken["references"].ToObject<List<Reference>>();
                             }
 
                             if (transactionOfToken.ContainsKey("bookingEntry"))
@@ -459,8 +459,8 @@ namespace Ixnovia.Company.EBay.Connector
                         }
                     }
 
-                    offset += (int) transactionObject["limit"];
-                } while (transactionObject.ContainsKey("Next") && transactionObject["Next"] != null);
+                    transactionOffset += (int) transactionObject["limit"];
+                } while (transactionObject.ContainsKey("next") && transactionObject["next"] != null);
             }
 
             return transactions;
@@ -480,7 +480,7 @@ namespace Ixnovia.Company.EBay.Connector
             {
                 var payoutAmount = decimal.Zero;
                 var transactionAmount = 0.00m;
-                var totalFeeAmount = 0.00m;
+                var totalFeeAmount = transaction.TotalFeeAmount.Value != "" ? decimal.Parse(transaction.TotalFeeAmount.Value, CultureInfo.InvariantCulture) : 0.00m;
                 var convertedFromValue = 0.00m;
                 var ebayCollectedTaxAmount = 0.00m;
                 var totalFeeBasisAmount = 0.00m;
