@@ -32,7 +32,7 @@ namespace WebStandIn
         /// <summary>http://127.0.0.1:port/ (ends with a slash).</summary>
         public string BaseAddress => "http://127.0.0.1:" + Port + "/";
 
-        /// <summary>The folder of the data files (Data/ beside the assembly; its code base, not a shadow copy).</summary>
+        /// <summary>The folder of the data files (Data/ beside the assembly; its code base, as test runners shadow-copy it).</summary>
         public static string DataFolder => Path.Combine(Path.GetDirectoryName(new Uri(typeof(WebServer).Assembly.CodeBase).LocalPath), "Data");
 
         private WebServer(int port)
