@@ -343,7 +343,6 @@ namespace Ixnovia.Company.Datev.Rewe.Writer
 
             string filePath = path + "\\" + fileName;
 
-            Encoding.RegisterProvider(CodePagesEncodingProvider.Instance);
             using (StreamWriter sw = new StreamWriter(filePath, false, Encoding.GetEncoding(1252)))
             {
                 sw.WriteLine(header1);
