@@ -184,13 +184,14 @@ Public Class Connector
 
     ''' <summary>
     ''' Der QueryProvider wird beim ersten Bedarf mit der JTL-Version (dbo.tVersion) und der
-    ''' Version des SQL-Servers erzeugt.
+    ''' Produktversion des SQL-Servers (z.B. "15.0.2000.5") erzeugt.
     ''' </summary>
     Private Function GetQueryProvider() As QueryProvider
         If _QueryProvider Is Nothing Then
             Dim versionTable As DataTable = RunQuery(New DataTable, "SELECT cVersion FROM dbo.tVersion", Nothing, "JTL-Version")
             If versionTable.Rows.Count = 0 Then Throw New ApplicationException("Die JTL-Version (dbo.tVersion) konnte nicht ermittelt werden.")
-            _QueryProvider = New QueryProvider(CStr(versionTable.Rows(0)(0)).Trim, _Connection.ServerVersion)
+            Dim serverVersion As DataTable = RunQuery(New DataTable, "SELECT CONVERT(NVARCHAR(128), SERVERPROPERTY('ProductVersion'))", Nothing, "SQL-Server-Version")
+            _QueryProvider = New QueryProvider(CStr(versionTable.Rows(0)(0)).Trim, CStr(serverVersion.Rows(0)(0)))
         End If
         Return _QueryProvider
     End Function
