@@ -233,9 +233,6 @@ Partial Class Base
         Dim compressableWorkSheets As Generic.List(Of WorkSheet) = Nothing
         Dim filteredCells As List(Of Cell) = Nothing
 
-        'Sammeln der Lohndaten aus den zu verdichtenden Tabellen und der zu schreibenden Basistabelle
-        Dim compressableWorks As List(Of WorkSheet) = GetCompressableWorkSheets(baseWorkSheet)
-
         'Stornierungskennzeichen auf Falsch ... , keine Zellen enhalten in Tabelle
         Dim isEmptyFile As Boolean = False
 
@@ -244,6 +241,9 @@ Partial Class Base
             .Clear()
             .AcceptChanges()
         End With
+
+        'Sammeln der Lohndaten aus den zu verdichtenden Tabellen und der zu schreibenden Basistabelle
+        Dim compressableWorks As List(Of WorkSheet) = GetCompressableWorkSheets(baseWorkSheet)
 
         'Geladene Zeilendaten abrufen ...
         filteredCells = baseWorkSheet.Cells.Where(Function(c As Cell) c.Row >= baseWorkSheet.DataStartRow).ToList
@@ -446,7 +446,7 @@ Partial Class Base
                 If dataColumns IsNot Nothing AndAlso dataColumns.Any Then
                     ' In a kept period all non-blank cells stay, label cells included; blank
                     ' cells are removed.
-                    dataColumns = result(partDate).Where(Function(c As Cell) c.value?.ToString.Trim.Length > 0).ToList
+                    dataColumns = result(partDate).Where(Function(c As Cell) c.value IsNot Nothing AndAlso c.value.ToString.Trim.Length > 0).ToList
                     result2.Add(partDate, dataColumns)
                 End If
             Next
@@ -1314,11 +1314,11 @@ Partial Class Base
 
                 'Suchkenner-Pattern [18,0]
                 laSearchPattern = "\[([ a-zA-Z0-9,/\\]){1,15}\]"
-                laNoKennerPattern = New Text.RegularExpressions.Regex(laSearchPattern, Text.RegularExpressions.RegexOptions.None)
+                Dim laExtensionPattern As New Text.RegularExpressions.Regex(laSearchPattern, Text.RegularExpressions.RegexOptions.None)
 
                 ' Extensions are searched only to the right of the first token, so bracket
                 ' groups before it are ignored.
-                Dim laNoInfos As Text.RegularExpressions.MatchCollection = laNoKennerPattern.Matches(laValue, laNoStartIndex)
+                Dim laNoInfos As Text.RegularExpressions.MatchCollection = laExtensionPattern.Matches(laValue, laNoStartIndex)
 
                 'Falls Kennernummer-Erweiterungen existieren ...
                 If laNoInfos?.Count > 0 Then

@@ -27,6 +27,8 @@ Friend Class ExcelReader
 
     Friend ReadOnly Property Log As Log
         Get
+            ' Base creates its reader before its log, so the log is taken on first use.
+            If Me._Log Is Nothing Then Me._Log = Base.Log
             Return Me._Log
         End Get
     End Property

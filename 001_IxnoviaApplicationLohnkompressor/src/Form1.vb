@@ -403,9 +403,9 @@ Public Class frmMain
                                    Base.SerialNo,
                                    Base.ProgramVersion,
                                    Base.DataBaseVersion,
-                                   Base.LicenceInfo,
+                                   Base.ReleaseInfo,
                                    AutoCloseSeconds,
-                                   "",
+                                   Base.LicenceInfo,
                                    "ohne Datenbank"
                                    )
 
@@ -553,11 +553,11 @@ Friend Class Log
                         If i = 0 Then
                             ' Levels other than the three listed get no label, only blank padding.
                             Select Case r.Level
-                                Case LogLevel.Info
+                                Case LogLevel.Information
                                     Linepraefix = "Information"
                                 Case LogLevel.Warning
                                     Linepraefix = "Warnung"
-                                Case LogLevel.Error
+                                Case LogLevel.Failure
                                     Linepraefix = "Fehler"
                             End Select
                         End If

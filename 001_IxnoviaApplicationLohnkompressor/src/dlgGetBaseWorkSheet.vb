@@ -190,7 +190,7 @@ Friend Class dlgGetBaseWorkSheet
             isOK = False
         End If
         If isOK = False Then
-            Me.Messenger.Message(MessageType.ActionIsRequired).Show()
+            Me.Messenger.Message(MessageKey.ActionIsRequired).Show()
         End If
         If isOK = True Then
             ' DataBoundItem is the list entry behind the selected row, not a value read back from
