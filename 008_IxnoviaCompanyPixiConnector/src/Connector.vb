@@ -375,8 +375,8 @@ Public Class Connector
         Return Shops
     End Function
 
-    Private Shared Function ServerCertificateValidationCallbackDelegate(sender As Object, certificate As Security.Cryptography.X509Certificates.X509Certificate,
-                             chain As Security.Cryptography.X509Certificates.X509Chain,
+    Private Shared Function ServerCertificateValidationCallbackDelegate(sender As Object, certificate As System.Security.Cryptography.X509Certificates.X509Certificate,
+                             chain As System.Security.Cryptography.X509Certificates.X509Chain,
                              sslPolicyErrors As Net.Security.SslPolicyErrors) As Boolean
         Return sslPolicyErrors = Net.Security.SslPolicyErrors.None
     End Function
@@ -483,7 +483,7 @@ Public Class Connector
             Invc.Hdr.INo = Item.InvoiceNo
             Invc.Hdr.IDt = Item.InvoiceDate
 
-            Invc.Hdr.TNetA = Invoice.TotalNetAmount
+            Invc.Hdr.TNetA = Item.grp.Last.TotalNetAmount
             Invc.Hdr.TVatA = Invoice.TotalVATAmount
             Invc.Hdr.TGrossA = Invoice.TotalGrossAmount
             Invc.Hdr.ShA = Invoice.ShippingAmount
@@ -696,7 +696,7 @@ Public Class Connector
                 Invoicetable.ReadXml("..\..\TestData\PIXI.XML")
             Else
                 AddHandler _NexusPixiClient.ClientProgress, AddressOf NexusPixiClientClientProgressEventhandler
-                Invoicetable = _NexusPixiClient.GetInvoices(DateFrom, DateTo, 1000, Client.OUTPUT_TYPE.NexusPixiArray, "", _ShopID)
+                Invoicetable = _NexusPixiClient.GetInvoices(DateFrom, DateTo, 1000, Client.OUTPUT_TYPE.TYPE_P2, "", _ShopID)
                 RemoveHandler _NexusPixiClient.ClientProgress, AddressOf NexusPixiClientClientProgressEventhandler
             End If
 
