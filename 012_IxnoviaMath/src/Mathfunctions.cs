@@ -207,7 +207,7 @@ namespace Ixnovia.Math
                         taxRateBaseAmount = leftover - remainingServiceAmount;
                         taxRateBaseAmountEUR = leftoverEUR - remainingServiceAmountEUR;
                     }
-                    if (taxRateBaseAmount != default(decimal))
+                    if (taxRateBaseAmount != default(decimal) || taxRateBaseAmountEUR != default(decimal))
                     {
                         ret.Add(new InvoiceItemAmount(taxRateBaseAmount, taxRateBaseAmountEUR, vatPercentage));
                     }

@@ -114,8 +114,12 @@ Public Class clsFormulaParser
                 Select Case FunctionToLoad
                     Case DefaultFunction.Plus
                         tmpFunctionsToLoad.Add(PlusDefinition())
+                    Case DefaultFunction.Minus
+                        tmpFunctionsToLoad.Add(MinusDefinition())
                     Case DefaultFunction.Multiplicate
                         tmpFunctionsToLoad.Add(MultiplicateDefinition())
+                    Case DefaultFunction.Divide
+                        tmpFunctionsToLoad.Add(DivideDefinition())
                     Case DefaultFunction.Contains
                         tmpFunctionsToLoad.Add(ContainsDefinition())
                     Case DefaultFunction.ContainsNot
@@ -154,7 +158,9 @@ Public Class clsFormulaParser
                         tmpFunctionsToLoad.Add((HoursWithinIntervallDefinition()))
                     Case DefaultFunction.All
                         tmpFunctionsToLoad.Add(PlusDefinition())
+                        tmpFunctionsToLoad.Add(MinusDefinition())
                         tmpFunctionsToLoad.Add(MultiplicateDefinition())
+                        tmpFunctionsToLoad.Add(DivideDefinition())
                         tmpFunctionsToLoad.Add(ContainsDefinition())
                         tmpFunctionsToLoad.Add(ContainsNotDefinition())
                         tmpFunctionsToLoad.Add(StartsWithDefinition())
@@ -394,7 +400,7 @@ Public Class clsFormulaParser
 
             Dim Params2 As New List(Of clsFunctionParameterSignature)
             Params2.Add(FP)
-            Dim MultiplicateFunction As New clsFunction("*", True, "Divideoperator für verschiedene Werte", Priority.Multiplicate_Divide, Params2, AddressOf DivideExecutor)
+            Dim MultiplicateFunction As New clsFunction("/", True, "Divideoperator für verschiedene Werte", Priority.Multiplicate_Divide, Params2, AddressOf DivideExecutor)
             Return MultiplicateFunction
         End Function
 
@@ -583,13 +589,12 @@ Public Class clsFormulaParser
         End Function
 
         ''' <summary>
-        ''' Only a zero-length parameter counts as empty. Quotes are not stripped here, so a quoted
-        ''' empty text of two quote characters is not empty.
+        ''' A zero-length parameter or a quoted empty text counts as empty.
         ''' </summary>
         Private Function EmptyExecutor(Params As List(Of String)) As String
             'Wenn der übergebene String leer ist, dann enthält er keinen Inhalt
             Dim tmpResult As String = "False"
-            If Params.Item(0).Length = 0 Then tmpResult = "True"
+            If EqualizeString(Params.Item(0)).Length = 0 Then tmpResult = "True"
 
             Return tmpResult
         End Function
@@ -626,7 +631,7 @@ Public Class clsFormulaParser
         Private Function NotEmptyExecutor(Params As List(Of String)) As String
             Dim tmpResult As String = "False"
             'Wenn der übergebene String leer ist, dann enthält er keinen Inhalt.
-            If Not Params.Item(0).Length = 0 Then tmpResult = "True"
+            If Not EqualizeString(Params.Item(0)).Length = 0 Then tmpResult = "True"
 
             Return tmpResult
         End Function
@@ -1507,7 +1512,7 @@ Public Class clsFormulaParser
 
     ''' <summary>
     ''' Chooses the one operation to evaluate next in Term and returns it, with its operands, as
-    ''' SubTerm. A sign counts only if the masked term has a space on each side of it. The smallest
+    ''' SubTerm. A sign counts only between spaces, the start of the term counting as one. The smallest
     ''' Priority value wins. On a tie, the later function in the Functions list replaces the earlier
     ''' one. The exception is a function already chosen, which is never replaced by an operator of
     ''' equal priority.
@@ -1518,7 +1523,7 @@ Public Class clsFormulaParser
         'Termteil, der am weitesten links unten auftaucht,
         Dim tmpWorkingString As String = SimplfyTerm(Term.Term)
         Dim tmpFunctions As List(Of clsFunction) = (From CurrentFunction In _Functions
-                                                    Where tmpWorkingString.Contains(" " & CurrentFunction.Sign.ToUpper & " ")).ToList
+                                                    Where (" " & tmpWorkingString).Contains(" " & CurrentFunction.Sign.ToUpper & " ")).ToList
         Dim tmpFunctionsDeterminated As clsFunction = Nothing
         Dim CurrentFunctionStartIndex As Integer = -1
         Dim CurrentFunctionEndIndex As Integer = -1
@@ -1526,7 +1531,7 @@ Public Class clsFormulaParser
 
         For Each CurrentFunction In tmpFunctions
             Dim ActualIndex As Integer = -1
-            ActualIndex = tmpWorkingString.IndexOf(CurrentFunction.Sign.ToUpper)
+            ActualIndex = (" " & tmpWorkingString).IndexOf(" " & CurrentFunction.Sign.ToUpper & " ")
 
             If Not ActualIndex = -1 Then
                 Dim CurrentFunctionIsRichtigeFunktion As Boolean = True
@@ -1856,19 +1861,19 @@ Public Class clsFormulaParser
 
     ''' <summary>
     ''' Returns at most one function, never Nothing: the one with the longest sign found in the
-    ''' masked term, with spaces removed on both sides. Removing spaces lets multi-word signs such
-    ''' as enthält nicht match. Longest-first means 1 &lt;= 2 yields &lt;= rather than &lt; or =.
+    ''' masked term with a space or the term's end on both sides, as SolveTerm wants it, so the
+    ''' minus of -8 is no sign. Longest-first means 1 &lt;= 2 yields &lt;= rather than &lt; or =.
     ''' </summary>
     Private Function TermFunctions(Term As String) As List(Of clsFunction)
 
         Dim tmpResult As New List(Of clsFunction)
         Dim tmpPreResult As New List(Of clsFunction)
-        Dim TmpWorkingString As String = SimplfyTerm(Term).ToUpper.Replace(" ", "")
+        Dim TmpWorkingString As String = " " & SimplfyTerm(Term).ToUpper & " "
 
         'Einen Zwischenergebnis-Teil erstellen, die alle Funktionen enthält, die in diesem Term enthalten sind (als potenzielle Funktion)
         'Die erste Funktion in der Reihenfolge ist die längste Funktion
         Dim tmpWorkingFunctionsOrdered As List(Of clsFunction) = (From CurrentFunction In _Functions
-                                                                  Where TmpWorkingString.Contains(CurrentFunction.Sign.ToUpper.Replace(" ", ""))
+                                                                  Where TmpWorkingString.Contains(" " & CurrentFunction.Sign.ToUpper & " ")
                                                                   Order By CurrentFunction.Sign.Replace(" ", "").Length).Reverse.ToList
 
         If tmpWorkingFunctionsOrdered IsNot Nothing AndAlso tmpWorkingFunctionsOrdered.Count > 0 Then
@@ -1880,7 +1885,7 @@ Public Class clsFormulaParser
                 Case Is > 1
                     'Wenn mehr als eine Funktion, dann die Funktion nehmen, die am längsten ist, also von den gefundenen Funktionen immer die erste gefundene
                     For Each FunctionCandidate In tmpWorkingFunctionsOrdered
-                        If TmpWorkingString.Contains(FunctionCandidate.Sign.ToUpper.Replace(" ", "")) Then
+                        If TmpWorkingString.Contains(" " & FunctionCandidate.Sign.ToUpper & " ") Then
                             tmpPreResult.Add(FunctionCandidate)
                             Exit For
                         End If
