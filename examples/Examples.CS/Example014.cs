@@ -1,30 +1,33 @@
 using System;
 using System.Collections.Generic;
 using System.ComponentModel.DataAnnotations;
+using System.IO;
 using Ixnovia.Model.Countries;
 using Newtonsoft.Json;
 
 namespace Examples
 {
-    /// <summary>014: checks a country and its standard VAT rate by the model's rules and prints them as JSON.
-    /// Arguments: name ISO2 ISO3 currency VAT percentage.</summary>
+    /// <summary>014: reads a JSON list of countries, checks each against its validation rules and writes
+    /// the valid ones back as JSON (second argument, else to the console).</summary>
     public static class Example014
     {
         public static int Run(string[] args)
         {
-            if (args.Length < 5)
+            if (args.Length == 0)
             {
-                Console.Error.WriteLine("Aufruf: 014 <Name> <ISO2> <ISO3> <Währung> <USt-Satz>");
+                Console.Error.WriteLine("Aufruf: 014 <Länder.json> [<Ausgabe.json>]");
                 return 2;
             }
-            var country = new Country(DateTime.MinValue, new DateTime(2100, 12, 31), args[0], args[1], args[2], "", "", "", args[3], false);
-            var rate = new VATRateInfo(VATRateInfo.EUVATTypes.Normal, DateTime.MinValue, new DateTime(2100, 12, 31), Convert.ToDecimal(args[4]));
-            var errors = new List<ValidationResult>();
-            Validator.TryValidateObject(country, new ValidationContext(country), errors, true);
-            Validator.TryValidateObject(rate, new ValidationContext(rate), errors, true);
-            errors.ForEach(e => Console.WriteLine("Fehler: " + e.ErrorMessage));
-            Console.WriteLine(JsonConvert.SerializeObject(new { country, rate }, Formatting.Indented));
-            return errors.Count == 0 ? 0 : 1;
+            var valid = new List<Country>();
+            foreach (var country in JsonConvert.DeserializeObject<List<Country>>(File.ReadAllText(args[0])))
+            {
+                var errors = new List<ValidationResult>();
+                if (Validator.TryValidateObject(country, new ValidationContext(country), errors, true)) valid.Add(country);
+                Console.WriteLine($"{country.CountryName} ({country.Iso2Code}, {country.CurrencyCode}, EU: {country.IsEUCountry}): " + (errors.Count == 0 ? "gültig" : string.Join(" ", errors)));
+            }
+            var json = JsonConvert.SerializeObject(valid, Formatting.Indented);
+            if (args.Length > 1) File.WriteAllText(args[1], json); else Console.WriteLine(json);
+            return 0;
         }
     }
 }
