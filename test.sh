@@ -6,6 +6,10 @@ cd "$(dirname "$0")"
 dotnet build BackEnd.sln -nologo -v q -clp:ErrorsOnly
 export LANG=de_DE.UTF-8 MONO_IOMAP=all
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-run=(mono "$runner" tests/CsTests/bin/Debug/net48/CsTests.dll tests/VbTests/bin/Debug/net48/VbTests.dll -parallel none "$@")
+run=(mono "$runner")
 if [ -z "${DISPLAY:-}" ] && command -v xvfb-run >/dev/null; then run=(xvfb-run -a "${run[@]}"); fi
-"${run[@]}"
+# RazorEngine (024) compiles its templates against every assembly loaded in the test domain; the NuGet
+# System.Memory that other parts' tests load clashes there with Mono's own Span, so 024 runs on its own.
+razor=CsTests.P024_FuzzyReportsTests
+"${run[@]}" tests/CsTests/bin/Debug/net48/CsTests.dll tests/VbTests/bin/Debug/net48/VbTests.dll -parallel none -noclass $razor "$@"
+"${run[@]}" tests/CsTests/bin/Debug/net48/CsTests.dll -parallel none -class $razor "$@"
