@@ -3,15 +3,22 @@ using Ixnovia.DateTime;
 
 namespace Examples
 {
-    /// <summary>010: date jobs for one date, and optionally a period ("3/24") and a number of minutes.</summary>
+    /// <summary>010: date jobs for one date, and optionally a period ("3/24") and a number of minutes;
+    /// "010 nist &lt;host&gt; &lt;port&gt;" reads the time from a daytime server.</summary>
     public static class Example010
     {
         public static int Run(string[] args)
         {
             if (args.Length == 0)
             {
-                Console.Error.WriteLine("Aufruf: 010 <Datum> [<Periode MM/JJ>] [<Minuten>]");
+                Console.Error.WriteLine("Aufruf: 010 <Datum> [<Periode MM/JJ>] [<Minuten>] | 010 nist <Host> <Port>");
                 return 2;
+            }
+            if (args[0] == "nist" && args.Length > 2)
+            {
+                DateTimeFunctions.NISTTimeServers = new[] { args[1] };
+                Console.WriteLine($"Zeit von {args[1]}:{args[2]}: {DateTimeFunctions.GetNISTTime(int.Parse(args[2]), 2000):G}");
+                return 0;
             }
             var date = DateTime.Parse(args[0]);
             Console.WriteLine($"Monat: {DateTimeFunctions.GetMonthName(date.Month)} ({DateTimeFunctions.GetDaysInMonth(date.Month, date.Year)} Tage)");
