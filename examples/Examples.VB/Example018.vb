@@ -27,6 +27,9 @@ Public Class Example018
         Catch ex As PayPalClient.PayPalRemoteException
             Console.WriteLine("Fehler von PayPal: " & ex.Message & vbCrLf & ex.Details)
             Return 1
+        Catch ex As PayPalClient.PayPalClientException
+            Console.WriteLine("Fehler: " & ex.Message)
+            Return 1
         End Try
         Return 0
     End Function

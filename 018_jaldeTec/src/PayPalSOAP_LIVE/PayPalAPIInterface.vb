@@ -114,11 +114,6 @@ Namespace PayPalSOAP_LIVE
         
     End Interface
     
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")>  _
-    Public Interface PayPalAPIInterfaceChannel
-        Inherits PayPalAPIInterface, System.ServiceModel.IClientChannel
-    End Interface
-    
     ''' <summary>
     ''' Service contract of PayPalAPIAAInterface. Every operation sends its Req element as the single body part and the
     ''' RequesterCredentials header, both in urn:ebay:api:PayPalAPI, with XmlSerializer; the SOAPAction is empty.
@@ -255,11 +250,6 @@ Namespace PayPalSOAP_LIVE
          System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
         Function ExternalRememberMeOptOut(ByVal request As ExternalRememberMeOptOutRequest) As ExternalRememberMeOptOutResponse
         
-    End Interface
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")>  _
-    Public Interface PayPalAPIAAInterfaceChannel
-        Inherits PayPalAPIAAInterface, System.ServiceModel.IClientChannel
     End Interface
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
