@@ -2,7 +2,7 @@ Option Strict On
 
 Imports System.IO
 Imports System.Data.Sql
-Imports ICSharpCode.SharpZipLib.Checksums
+Imports ICSharpCode.SharpZipLib.Checksum
 Imports ICSharpCode.SharpZipLib.Zip
 Imports ixnoviaUniversal
 Imports System.Text

@@ -77,13 +77,13 @@ Friend Class clsJTLUpdater
 			' The prompt repeats for any answer other than Abort, Ignore or Retry. Abort, and
 			' Ignore without an Ok confirmation, leave by throwing.
 			Do While DoUpdate = True
-				Select Case Messenger.Message(24).Show(UserNames)
+				Select Case clsJTLConnectorBase.Messenger.Message(24).Show(UserNames)
 					Case MsgBoxResult.Abort
 						Throw New xmlDBManager.UserAbortedException("Update durch Benutzer abgebrochen!")
 					Case MsgBoxResult.Ignore
 						' Ignore continues the update while other users still hold entries in
 						' the lock file, but only after a second confirmation.
-						If Messenger.Message(25).Show = MsgBoxResult.Ok Then
+						If clsJTLConnectorBase.Messenger.Message(25).Show = MsgBoxResult.Ok Then
 							Exit Do
 						Else
 							Throw New xmlDBManager.UserAbortedException("Update durch Benutzer abgebrochen!")
@@ -175,7 +175,7 @@ Friend Class clsJTLUpdater
 					DataSetToFill.Dispose()
 				End If
 				If DoUpdate = True Then Me.UnlockApplication()
-				If DoUpdate = True Then Messenger.Message(26).Show(InitialDataBaseVersion, CurrentDataBaseVersion)
+				If DoUpdate = True Then clsJTLConnectorBase.Messenger.Message(26).Show(InitialDataBaseVersion, CurrentDataBaseVersion)
 			End If
 
 		Catch ex As Exception

@@ -20,8 +20,8 @@ Friend Class dlgSettings
     _Settings = Settings
 
     _Errorprovider = New ErrorProvider()
-    ' Zero keeps the error icon steady instead of blinking.
-    _Errorprovider.BlinkRate = 0
+    ' NeverBlink keeps the error icon steady, as a blink rate of 0 does on Windows (Mono's ErrorProvider throws on 0).
+    _Errorprovider.BlinkStyle = ErrorBlinkStyle.NeverBlink
 
 
   End Sub 'New

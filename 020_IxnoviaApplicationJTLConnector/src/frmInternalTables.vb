@@ -6,8 +6,9 @@ Friend Class frmInternalTables
     Friend Sub New(Connector As clsJTLConnectorBase)
 
         InitializeComponent()
-        Me.CenterToScreen()
+        ' TopLevel first, as in frmMain: Mono shows a form whose handle CenterToScreen has created when TopLevel is set, and ShowDialog then refuses it.
         Me.TopLevel = True
+        Me.CenterToScreen()
         Me._Connector = Connector
 
         Dim lst As New List(Of String)
