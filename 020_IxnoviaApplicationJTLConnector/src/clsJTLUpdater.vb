@@ -179,7 +179,7 @@ Friend Class clsJTLUpdater
 			End If
 
 		Catch ex As Exception
-			' Any failure after the lock was written rewrites the lock file before the
+			' Any failure after the lock was written releases the lock before the
 			' exception goes to the caller.
 			Me.UnlockApplication()
 			Throw ex
@@ -248,10 +248,8 @@ Friend Class clsJTLUpdater
 		Dim utEncoding As System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
 
 		Try
+			' Append is False and nothing is written, so the file is emptied and the lock released.
 			swFileStream = New System.IO.StreamWriter(FileName, False, utEncoding)
-			Dim ComputerAndUser As String = My.Computer.Name & ";" & My.User.Name
-			Dim LockFileAndComputerAndUser As String = Me._JTLConnectorBase.DataPath & "\JTLConnectorDB.xml" & ";" & ComputerAndUser
-			swFileStream.WriteLine(LockFileAndComputerAndUser)
 			swFileStream.Close()
 			swFileStream.Dispose()
 		Catch ex As Exception

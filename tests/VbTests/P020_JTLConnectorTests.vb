@@ -18,6 +18,9 @@ Public Class P020_JTLConnectorTests
     Private ReadOnly _OldDataPath As Object
 
     Public Sub New()
+        ' clsJTLConnectorBase reads its message file beside the program; the runner may shadow-copy 020, so it goes there too.
+        Dim messageFile As String = Path.Combine(Path.GetDirectoryName(GetType(clsJTLConnectorBase).Assembly.Location), "JTLConnectorMsgs.xml")
+        If Not File.Exists(messageFile) Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "JTLConnectorMsgs.xml"), messageFile)
         Directory.CreateDirectory(_Folder)
         Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(clsJTLConnectorBase.RegistryPath)
             _OldDataPath = key.GetValue("DataPath")
@@ -151,14 +154,14 @@ Public Class P020_JTLConnectorTests
 
     <Fact>
     Public Sub ExportJTLInvoices_WritesTheZippedNreiFileThatDecryptInvoiceNREIFileCounts()
-        Using server = SqlServerStandIn.TdsServer.Start(0, "sa", "StandIn1")
+        Using server = SqlServerStandIn.TdsServer.Start(0, JTLStandInFixture.User, JTLStandInFixture.Password, JTLStandInFixture.DataFile)
             Using connectorBase As New clsJTLConnectorBase
                 connectorBase.Init()
                 With connectorBase.Settings.SettingsRow
                     .SQLServerName = server.DataSource
                     .SQLDatabaseName = "eazybusiness"
-                    .UserName = "sa"
-                    .Password = "StandIn1"
+                    .UserName = JTLStandInFixture.User
+                    .Password = JTLStandInFixture.Password
                     .ExportPath = _Folder
                     .JTLCompanyIDs = "1,2"
                     .DateFrom = #2/1/2025#
