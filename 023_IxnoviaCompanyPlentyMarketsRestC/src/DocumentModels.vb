@@ -88,6 +88,22 @@ Public Class DocumentAccountingSummary
 End Class
 
 ''' <summary>
+''' The document a summary belongs to (for reversals the reversed one); number is the number with prefix.
+''' </summary>
+Public Class DocumentAccountingSummaryParentDocument
+    Public Property [type] As String
+    Public Property number As String
+End Class
+
+''' <summary>
+''' The summary's own document.
+''' </summary>
+Public Class DocumentAccountingSummaryDocument
+    Public Property [type] As String
+    Public Property number As String
+End Class
+
+''' <summary>
 ''' Amounts are Decimal so money values keep exact decimal fractions. Nothing here checks that
 ''' the totals match each other or the sum of the vat entries.
 ''' </summary>
@@ -618,4 +634,12 @@ Public Class Document
         Return -1
 
     End Function
+End Class
+
+''' <summary>
+''' A reference of a document, e.g. type "order" with the order id as value.
+''' </summary>
+Public Class DocumentReference
+    Public Property [type] As String
+    Public Property value As String
 End Class

@@ -13,13 +13,9 @@ Public Class Unit
 
     Public Property position As Integer
 
-    ''' <summary>
-    ''' A public field rather than a property. Newtonsoft.Json still reads and writes it, but
-    ''' code that looks only at properties, such as data binding, will miss it.
-    ''' </summary>
-    Public unitOfMeasurement As String
+    Public Property unitOfMeasurement As String
 
-    Public isDecimalPlacesAllowed As Boolean
+    Public Property isDecimalPlacesAllowed As Boolean
 
     ''' <summary>
     ''' Stays Nothing when the response carries no names, so check before iterating.

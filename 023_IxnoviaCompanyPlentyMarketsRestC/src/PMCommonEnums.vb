@@ -117,6 +117,7 @@ Friend Enum OrderDateType
     SubscriptionNextRun = 15
     PurchaseDate = 16
     FinishDate = 17
+    ShippingDate = 18
 End Enum
 
 
@@ -139,4 +140,8 @@ Friend Enum OrderItemType
     ItemSet = 13
     SetComponent = 14
     OrderProperty = 15
+    Discount = 16
+    ServiceCosts = 17
+    Item = 18
+    ShippingCostsDiscount = 19
 End Enum

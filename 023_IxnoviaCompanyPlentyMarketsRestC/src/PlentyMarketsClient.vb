@@ -361,6 +361,7 @@ Public Class PlentyMarketsClient
             Dim ende = Date.Now
 
             HandleHeaders(response)
+            HandleErrors(response)
             If response.Data.isLastPage Then
                 isLastPage = False
             End If

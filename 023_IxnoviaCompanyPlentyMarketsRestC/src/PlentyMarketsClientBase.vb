@@ -277,7 +277,7 @@ Public MustInherit Class PlentyMarketsClientBase
     Protected Sub HandleErrors(ByVal response As RestSharp.IRestResponse)
         If response Is Nothing OrElse String.IsNullOrWhiteSpace(response.Content) Then
             Dim message As String = My.Resources.errResponseEmpty
-            If Not String.IsNullOrWhiteSpace(response.ErrorMessage) Then
+            If response IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(response.ErrorMessage) Then
                 message = message & " " & response.ErrorMessage
             End If
             Throw New ApplicationException(message)

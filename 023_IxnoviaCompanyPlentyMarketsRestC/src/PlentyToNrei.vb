@@ -1124,7 +1124,7 @@ Public Class PlentyToNrei
             ' aborts the whole document.
             Case OrderItemType.Variation, OrderItemType.ItemBundle, OrderItemType.BundleComponent, OrderItemType.ItemSet, OrderItemType.SetComponent
                 itemPos.AST = PositionType.OtherStandardGoods
-            Case OrderItemType.UnassignedVariation, OrderItemType.Deposit
+            Case OrderItemType.UnassigendVariation, OrderItemType.Deposit
                 itemPos.AST = PositionType.GoodItem
             Case OrderItemType.ShippingCosts ' Fall 6
                 itemPos.AST = PositionType.ShippingAndHandlingForCashOnDelivery
