@@ -47,7 +47,7 @@ namespace WebStandIn
             var permitted = user["clients"].Values<string>().ToList();
             if (path == "userinfo" && method == "GET")
             {
-                Json(context, 200, new JObject(user.Properties().Where(p => p.Name != "clients")));
+                WebServer.Json(context, 200, new JObject(user.Properties().Where(p => p.Name != "clients")));
                 return;
             }
             if (parts.Length < 3 || string.Join("/", parts.Take(3)) != "accounting/v1/clients")
@@ -57,7 +57,7 @@ namespace WebStandIn
             }
             if (parts.Length == 3 && method == "GET")
             {
-                Json(context, 200, new JArray(_data["clients"].Where(c => permitted.Contains((string)c["id"])).Select(ClientInfo)));
+                WebServer.Json(context, 200, new JArray(_data["clients"].Where(c => permitted.Contains((string)c["id"])).Select(ClientInfo)));
                 return;
             }
             var client = (JObject)_data["clients"].FirstOrDefault(c => (string)c["id"] == parts[3]);
@@ -66,7 +66,7 @@ namespace WebStandIn
             else if (!permitted.Contains(parts[3]))
                 Error(context, 403, "insufficient_permissions", $"Keine Berechtigung für Mandant {parts[3]}.");
             else if (parts.Length == 5 && parts[4] == "document-types" && method == "GET")
-                Json(context, 200, client["document_types"]);
+                WebServer.Json(context, 200, client["document_types"]);
             else if (parts.Length == 6 && parts[4] == "documents" && method == "PUT")
                 PutDocument(context, client, parts[5]);
             else if (parts.Length == 5 && parts[4] == "dtvf-files" && method == "POST")
@@ -76,9 +76,9 @@ namespace WebStandIn
                 if (!_jobs.TryGetValue(parts[5], out JObject job) || (string)job["client"] != parts[3])
                     Error(context, 404, "job_not_found", $"Job {parts[5]} nicht gefunden.");
                 else if (parts.Length == 6)
-                    Json(context, 200, new JObject { ["jobid"] = job["jobid"], ["status"] = job["status"] });
+                    WebServer.Json(context, 200, new JObject { ["jobid"] = job["jobid"], ["status"] = job["status"] });
                 else if (parts.Length == 7 && parts[6] == "protocol-entries")
-                    Json(context, 200, job["protocol"]);
+                    WebServer.Json(context, 200, job["protocol"]);
                 else
                     Error(context, 404, "not_found", "Unbekannter Pfad: " + path);
             }
@@ -108,7 +108,7 @@ namespace WebStandIn
                 string token = Guid.NewGuid().ToString("N");
                 _tokens[token] = (JObject)_data["users"].First(u => (string)u["sub"] == (string)app["user"]);
                 form.TryGetValue("scope", out string scope);
-                Json(context, 200, new JObject { ["access_token"] = token, ["token_type"] = "Bearer", ["expires_in"] = 900, ["refresh_token"] = Guid.NewGuid().ToString("N"), ["scope"] = scope });
+                WebServer.Json(context, 200, new JObject { ["access_token"] = token, ["token_type"] = "Bearer", ["expires_in"] = 900, ["refresh_token"] = Guid.NewGuid().ToString("N"), ["scope"] = scope });
             }
         }
 
@@ -126,7 +126,7 @@ namespace WebStandIn
             else
             {
                 var fileInfo = new JObject { ["id"] = Guid.NewGuid().ToString(), ["name"] = file.FileName, ["size"] = file.Content.Length, ["upload_date"] = DateTime.UtcNow, ["media_type"] = "application/pdf" };
-                Json(context, 200, new JObject { ["id"] = documentId, ["files"] = new JArray(fileInfo), ["document_type"] = documentType, ["note"] = metadata["note"] });
+                WebServer.Json(context, 200, new JObject { ["id"] = documentId, ["files"] = new JArray(fileInfo), ["document_type"] = documentType, ["note"] = metadata["note"] });
             }
         }
 
@@ -166,7 +166,7 @@ namespace WebStandIn
                 ["status"] = failed ? 3 : 2, ["client"] = client["id"], ["protocol"] = protocol
             };
             _jobs[(string)job["jobid"]] = job;
-            Json(context, 201, new JObject(job.Properties().Where(p => p.Name != "status" && p.Name != "client" && p.Name != "protocol")));
+            WebServer.Json(context, 201, new JObject(job.Properties().Where(p => p.Name != "status" && p.Name != "client" && p.Name != "protocol")));
         }
 
         /// <summary>The fields of one CSV line (";" outside quotes), quotes removed.</summary>
@@ -205,12 +205,7 @@ namespace WebStandIn
 
         private static void Error(HttpListenerContext context, int status, string error, string description)
         {
-            Json(context, status, new JObject { ["error"] = error, ["error_description"] = description, ["request_id"] = Guid.NewGuid().ToString() });
-        }
-
-        private static void Json(HttpListenerContext context, int status, JToken body)
-        {
-            WebServer.Respond(context, status, "application/json", body.ToString(Formatting.None));
+            WebServer.Json(context, status, new JObject { ["error"] = error, ["error_description"] = description, ["request_id"] = Guid.NewGuid().ToString() });
         }
     }
 }

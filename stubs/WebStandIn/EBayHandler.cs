@@ -60,7 +60,7 @@ namespace WebStandIn
                 else if (program == null)
                     Error(context, 404, 20403, "API_ACCOUNT", "No payments program " + parts[5] + " for marketplace " + parts[4] + ".");
                 else
-                    Json(context, 200, program);
+                    WebServer.Json(context, 200, program);
             }
             else
                 Error(context, 404, 2002, "ACCESS", "Resource not found");
@@ -71,9 +71,7 @@ namespace WebStandIn
         private static void Token(HttpListenerContext context)
         {
             var form = HttpUtility.ParseQueryString(WebServer.ReadBody(context.Request));
-            string basic = context.Request.Headers["Authorization"] ?? "", client = "";
-            try { if (basic.StartsWith("Basic ")) client = Encoding.UTF8.GetString(Convert.FromBase64String(basic.Substring(6))); }
-            catch (FormatException) { }
+            string client = WebServer.BasicCredentials(context.Request);
             var app = Load("apps.json")["apps"].FirstOrDefault(a => (string)a["appid"] + ":" + (string)a["certid"] == client);
             var grant = app?["refreshTokens"].FirstOrDefault(t => (string)t["refreshToken"] == form["refresh_token"]);
             var requested = (form["scope"] ?? "").Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries);
@@ -89,7 +87,7 @@ namespace WebStandIn
             {
                 string token = "v^1.1#i^1#" + Guid.NewGuid().ToString("N");
                 AccessTokens[token] = new JObject { ["seller"] = grant["seller"], ["scopes"] = new JArray(requested.Length > 0 ? requested : grant["scopes"].Values<string>().ToArray()) };
-                Json(context, 200, new JObject { ["access_token"] = token, ["expires_in"] = 7200, ["token_type"] = "User Access Token" });
+                WebServer.Json(context, 200, new JObject { ["access_token"] = token, ["expires_in"] = 7200, ["token_type"] = "User Access Token" });
             }
         }
 
@@ -128,7 +126,7 @@ namespace WebStandIn
             if (offset > 0) answer["prev"] = Link(context.Request.Url, limit, Math.Max(0, offset - limit));
             answer["total"] = all.Count;
             answer[collection] = new JArray(all.Skip(offset).Take(limit));
-            Json(context, 200, answer);
+            WebServer.Json(context, 200, answer);
         }
 
         private static bool TryDate(string text, out DateTime? date)
@@ -156,19 +154,14 @@ namespace WebStandIn
                 new JsonSerializerSettings { DateParseHandling = DateParseHandling.None });
         }
 
-        private static void Json(HttpListenerContext context, int status, JToken body)
-        {
-            WebServer.Respond(context, status, "application/json", body.ToString(Formatting.None));
-        }
-
         private static void OAuthError(HttpListenerContext context, int status, string error, string description)
         {
-            Json(context, status, new JObject { ["error"] = error, ["error_description"] = description });
+            WebServer.Json(context, status, new JObject { ["error"] = error, ["error_description"] = description });
         }
 
         private static void Error(HttpListenerContext context, int status, int errorId, string domain, string message)
         {
-            Json(context, status, new JObject { ["errors"] = new JArray(new JObject { ["errorId"] = errorId, ["domain"] = domain, ["category"] = "REQUEST", ["message"] = message }) });
+            WebServer.Json(context, status, new JObject { ["errors"] = new JArray(new JObject { ["errorId"] = errorId, ["domain"] = domain, ["category"] = "REQUEST", ["message"] = message }) });
         }
     }
 }

@@ -29,7 +29,7 @@ namespace WebStandIn
                 WebServer.Respond(context, 404, "application/json", "{\"error_code\":\"NOT_FOUND\"}");
                 return;
             }
-            string merchant = Merchant(context.Request.Headers["Authorization"]);
+            string merchant = Merchant(context.Request);
             if (merchant == null)
             {
                 WebServer.Respond(context, 401, "application/json", "{\"error_code\":\"UNAUTHORIZED\"}");
@@ -78,12 +78,9 @@ namespace WebStandIn
         }
 
         /// <summary>The merchant of the Basic-auth user of Data/Klarna/users.csv, or null.</summary>
-        private static string Merchant(string authorization)
+        private static string Merchant(HttpListenerRequest request)
         {
-            if (authorization == null || !authorization.StartsWith("Basic ")) return null;
-            string credentials;
-            try { credentials = Encoding.UTF8.GetString(Convert.FromBase64String(authorization.Substring(6).Trim())); }
-            catch (FormatException) { return null; }
+            string credentials = WebServer.BasicCredentials(request);
             return Rows("users.csv").Where(u => u[0] + ":" + u[1] == credentials).Select(u => u[2]).FirstOrDefault();
         }
 

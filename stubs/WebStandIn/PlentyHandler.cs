@@ -19,6 +19,7 @@ using System.IO;
 using System.Linq;
 using System.Net;
 using System.Text;
+using ICSharpCode.SharpZipLib.Zip;
 using System.Text.RegularExpressions;
 using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;
@@ -54,7 +55,7 @@ namespace WebStandIn
                 string token = Guid.NewGuid().ToString("N") + Guid.NewGuid().ToString("N");
                 _tokens[token] = (int)user["user_id"];
                 context.Response.AddHeader("Date", DateTime.UtcNow.ToString("r", CultureInfo.InvariantCulture));
-                Json(context, 200, new JObject { ["tokenType"] = "Bearer", ["expiresIn"] = 86400, ["accessToken"] = token,
+                WebServer.Json(context, 200, new JObject { ["tokenType"] = "Bearer", ["expiresIn"] = 86400, ["accessToken"] = token,
                                                  ["refreshToken"] = Guid.NewGuid().ToString("N"), ["user_id"] = user["user_id"] });
                 return;
             }
@@ -84,7 +85,7 @@ namespace WebStandIn
             if (route == "orders")
                 Paged(context, _data["orders"].Where(o => OrderMatches(o, query)).Select(OrderOut));
             else if (route == "orders/#")
-                Json(context, 200, OrderOut(order));
+                WebServer.Json(context, 200, OrderOut(order));
             else if (route == "orders/#/documents")
                 Paged(context, Documents(ids[0], null).Select(d => DocumentOut(d, withReferences)));
             else if ((m = Regex.Match(route, "^orders/#/documents/downloads(?:/([A-Za-z]+))?$")).Success)
@@ -92,18 +93,18 @@ namespace WebStandIn
             else if ((m = Regex.Match(route, "^orders/#/documents/([A-Za-z]+)$")).Success)
                 Paged(context, Documents(ids[0], DocumentType(m.Groups[1].Value)).Select(d => DocumentOut(d, withReferences)));
             else if (route == "orders/#/shipping/shipping_information" && order["shippingInformation"] != null)
-                Json(context, 200, order["shippingInformation"]);
+                WebServer.Json(context, 200, order["shippingInformation"]);
             else if (route == "orders/#/shipping/shipping_information")
                 Error(context, 404, $"Keine Versandinformationen zu Auftrag {ids[0]}.");
             else if (route == "orders/#/addresses/#")
-                Json(context, 200, new JArray(order["addressRelations"].Where(r => (int)r["typeId"] == ids[1])
+                WebServer.Json(context, 200, new JArray(order["addressRelations"].Where(r => (int)r["typeId"] == ids[1])
                     .Select(r => Address((int)r["addressId"])).Where(a => a != null)));
             else if (route == "orders/documents/accounting_summary")
                 Paged(context, _data["accountingSummaries"].Where(s => query["orderId"] == null || (string)s["orderId"] == query["orderId"]));
             else if ((m = Regex.Match(route, "^orders/documents/downloads/([A-Za-z]+)$")).Success)
                 Zip(context, Page(DocumentsByDate(DocumentType(m.Groups[1].Value), query), query, out _).ToList());
             else if (route == "orders/referrers")
-                Json(context, 200, _data["referrers"]);
+                WebServer.Json(context, 200, _data["referrers"]);
             else if ((m = Regex.Match(route, "^orders/documents/([A-Za-z]+)$")).Success)
                 Paged(context, DocumentsByDate(DocumentType(m.Groups[1].Value), query).Select(d => DocumentOut(d, withReferences)));
             else if (route == "accounts/contacts")
@@ -114,20 +115,20 @@ namespace WebStandIn
                 if (found == null)
                     Error(context, 404, (route == "accounts/addresses/#" ? "Adresse " : "Kontakt ") + ids[0] + " nicht gefunden.");
                 else
-                    Json(context, 200, found);
+                    WebServer.Json(context, 200, found);
             }
             else if (route == "payments/methods")
-                Json(context, 200, _data["paymentMethods"]);
+                WebServer.Json(context, 200, _data["paymentMethods"]);
             else if (route == "payments/orders/#")
-                Json(context, 200, new JArray(_data["payments"].Where(p => (int)p["orderId"] == ids[0])
+                WebServer.Json(context, 200, new JArray(_data["payments"].Where(p => (int)p["orderId"] == ids[0])
                     .Select(p => new JObject(((JObject)p).Properties().Where(x => x.Name != "properties" && x.Name != "orderId")))));
             else if (route == "payments/#/properties")
-                Json(context, 200, new JArray((_data["payments"].FirstOrDefault(p => (int)p["id"] == ids[0])?["properties"] ?? new JArray())
+                WebServer.Json(context, 200, new JArray((_data["payments"].FirstOrDefault(p => (int)p["id"] == ids[0])?["properties"] ?? new JArray())
                     .Select(x => new JObject(((JObject)x).Properties()) { ["paymentId"] = ids[0] })));
             else if (route == "items/units")
-                Json(context, 200, _data["units"]);
+                WebServer.Json(context, 200, _data["units"]);
             else if (route == "exports")
-                Json(context, 200, _data["exports"]);
+                WebServer.Json(context, 200, _data["exports"]);
             else
                 Error(context, 404, "Unbekannter Pfad: " + path);
         }
@@ -227,49 +228,25 @@ namespace WebStandIn
         private static void Paged(HttpListenerContext context, IEnumerable<JToken> all)
         {
             Page(all, context.Request.QueryString, out JObject page);
-            Json(context, 200, page);
+            WebServer.Json(context, 200, page);
         }
 
-        /// <summary>A ZIP archive with one PDF per document, stored uncompressed (as Mono's ZipArchive always deflates).</summary>
+        /// <summary>A ZIP archive with one PDF per document, stored uncompressed.</summary>
         private void Zip(HttpListenerContext context, IEnumerable<JToken> documents)
         {
             using (var buffer = new MemoryStream())
-            using (var zip = new BinaryWriter(buffer))
             {
-                var central = new MemoryStream();
-                var directory = new BinaryWriter(central);
-                int count = 0;
-                DateTime now = DateTime.Now;
-                ushort time = (ushort)((now.Hour << 11) | (now.Minute << 5) | (now.Second / 2)), date = (ushort)(((now.Year - 1980) << 9) | (now.Month << 5) | now.Day);
-                foreach (JToken d in documents)
+                using (var zip = new ZipOutputStream(buffer) { IsStreamOwner = false, UseZip64 = UseZip64.Off })
                 {
-                    byte[] name = Encoding.UTF8.GetBytes(FileName(d)), pdf = Pdf(DocumentLines(d));
-                    uint crc = Crc32(pdf), offset = (uint)buffer.Position;
-                    zip.Write(0x04034b50u); zip.Write((ushort)20); zip.Write((ushort)0x0800); zip.Write((ushort)0); zip.Write(time); zip.Write(date);
-                    zip.Write(crc); zip.Write(pdf.Length); zip.Write(pdf.Length); zip.Write((ushort)name.Length); zip.Write((ushort)0); zip.Write(name); zip.Write(pdf);
-                    directory.Write(0x02014b50u); directory.Write((ushort)20); directory.Write((ushort)20); directory.Write((ushort)0x0800); directory.Write((ushort)0);
-                    directory.Write(time); directory.Write(date); directory.Write(crc); directory.Write(pdf.Length); directory.Write(pdf.Length);
-                    directory.Write((ushort)name.Length); directory.Write(new byte[12]); directory.Write(offset); directory.Write(name);
-                    count++;
+                    foreach (JToken d in documents)
+                    {
+                        byte[] pdf = Pdf(DocumentLines(d));
+                        zip.PutNextEntry(new ZipEntry(FileName(d)) { CompressionMethod = CompressionMethod.Stored, Size = pdf.Length, IsUnicodeText = true });
+                        zip.Write(pdf, 0, pdf.Length);
+                    }
                 }
-                uint start = (uint)buffer.Position;
-                zip.Write(central.ToArray());
-                zip.Write(0x06054b50u); zip.Write(0u); zip.Write((ushort)count); zip.Write((ushort)count); zip.Write((uint)central.Length); zip.Write(start); zip.Write((ushort)0);
-                zip.Flush();
                 WebServer.Respond(context, 200, "application/zip", buffer.ToArray());
             }
-        }
-
-        private static uint Crc32(byte[] data)
-        {
-            uint crc = 0xFFFFFFFF;
-            foreach (byte b in data)
-            {
-                crc ^= b;
-                for (int k = 0; k < 8; k++)
-                    crc = (crc >> 1) ^ (0xEDB88320u & (uint)-(int)(crc & 1));
-            }
-            return ~crc;
         }
 
         /// <summary>The text of a document as the shop prints it: sender, customer address, kind and number, dates,
@@ -342,12 +319,7 @@ namespace WebStandIn
 
         private static void Error(HttpListenerContext context, int status, string message)
         {
-            Json(context, status, new JObject { ["error"] = new JObject { ["code"] = status, ["message"] = message } });
-        }
-
-        private static void Json(HttpListenerContext context, int status, JToken body)
-        {
-            WebServer.Respond(context, status, "application/json", body.ToString(Formatting.None));
+            WebServer.Json(context, status, new JObject { ["error"] = new JObject { ["code"] = status, ["message"] = message } });
         }
     }
 }

@@ -104,6 +104,20 @@ namespace WebStandIn
             Respond(context, status, contentType + "; charset=" + (encoding ?? Encoding.UTF8).WebName, (encoding ?? Encoding.UTF8).GetBytes(body ?? ""));
         }
 
+        public static void Json(HttpListenerContext context, int status, Newtonsoft.Json.Linq.JToken body)
+        {
+            Respond(context, status, "application/json", body.ToString(Newtonsoft.Json.Formatting.None));
+        }
+
+        /// <summary>"user:password" of a Basic Authorization header, or null when there is none.</summary>
+        public static string BasicCredentials(HttpListenerRequest request)
+        {
+            string authorization = request.Headers["Authorization"] ?? "";
+            if (!authorization.StartsWith("Basic ")) return null;
+            try { return Encoding.UTF8.GetString(Convert.FromBase64String(authorization.Substring(6).Trim())); }
+            catch (FormatException) { return null; }
+        }
+
         public static void Respond(HttpListenerContext context, int status, string contentType, byte[] body)
         {
             var response = context.Response;
