@@ -32,7 +32,7 @@ namespace SqlServerStandIn
         public JtlDatabase Database { get; }
 
         /// <summary>Data/JTL-Wawi.json beside the assembly.</summary>
-        public static string DefaultDataFile => Path.Combine(Path.GetDirectoryName(typeof(TdsServer).Assembly.Location), "Data", "JTL-Wawi.json");
+        public static string DefaultDataFile => Path.Combine(Path.GetDirectoryName(new Uri(typeof(TdsServer).Assembly.CodeBase).LocalPath), "Data", "JTL-Wawi.json");
 
         private TdsServer(int port, string user, string password, JtlDatabase database)
         {

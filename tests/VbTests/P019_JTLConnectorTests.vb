@@ -18,9 +18,7 @@ Public Class JTLStandInFixture
 
     Public Const User As String = "sa"
     Public Const Password As String = "StandIn1"
-    ' The data file beside the test assembly (xunit runs a shadow copy, so not TdsServer.DefaultDataFile).
-    Public Shared ReadOnly DataFile As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "JTL-Wawi.json")
-    Public ReadOnly Server As TdsServer = TdsServer.Start(0, User, Password, DataFile)
+    Public ReadOnly Server As TdsServer = TdsServer.Start(0, User, Password)
 
     Public Function NewConnector() As Connector
         Return New Connector(Server.DataSource, Server.Database.Name, User, Password, 30)
@@ -164,7 +162,7 @@ Public Class P019_JTLConnectorTests
 
     ''' <summary>A stand-in with a changed copy of the data set.</summary>
     Private Function StartStandIn(change As Action(Of JObject)) As TdsServer
-        Dim data = JObject.Parse(File.ReadAllText(JTLStandInFixture.DataFile))
+        Dim data = JObject.Parse(File.ReadAllText(TdsServer.DefaultDataFile))
         change(data)
         Dim dataFile = Path.Combine(_folder, Guid.NewGuid().ToString("N") & ".json")
         File.WriteAllText(dataFile, data.ToString())

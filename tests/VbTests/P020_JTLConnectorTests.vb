@@ -154,7 +154,7 @@ Public Class P020_JTLConnectorTests
 
     <Fact>
     Public Sub ExportJTLInvoices_WritesTheZippedNreiFileThatDecryptInvoiceNREIFileCounts()
-        Using server = SqlServerStandIn.TdsServer.Start(0, JTLStandInFixture.User, JTLStandInFixture.Password, JTLStandInFixture.DataFile)
+        Using server = SqlServerStandIn.TdsServer.Start(0, JTLStandInFixture.User, JTLStandInFixture.Password)
             Using connectorBase As New clsJTLConnectorBase
                 connectorBase.Init()
                 With connectorBase.Settings.SettingsRow
