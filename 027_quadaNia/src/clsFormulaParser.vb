@@ -912,7 +912,7 @@ Public Class clsFormulaParser
                 Dim tmpDateTimeValue2 As DateTime = Nothing
 
                 If Not Value1 = "" Then
-                    If Decimal.TryParse(Value1, tmpNumberValue1) Then
+                    If Decimal.TryParse(Value1, Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, tmpNumberValue1) Then
                         IsNumeric1 = True
                     ElseIf DateTime.TryParse(Value1, tmpDateTimeValue1) Then
                         IsDate1 = True
@@ -920,7 +920,7 @@ Public Class clsFormulaParser
                 End If
 
                 If Not Value2 = "" Then
-                    If Decimal.TryParse(Value2, tmpNumberValue2) Then
+                    If Decimal.TryParse(Value2, Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, tmpNumberValue2) Then
                         IsNumeric2 = True
                     ElseIf DateTime.TryParse(Value2, tmpDateTimeValue2) Then
                         IsDate2 = True
@@ -1420,7 +1420,7 @@ Public Class clsFormulaParser
             If tmpTerm.Length > 0 Then
                 Dim FirstChar As String = tmpTerm.Substring(0, 1)
                 Dim LastChar As String = tmpTerm.Substring(tmpTerm.Length - 1, 1)
-                Dim CurrentTerm As String = tmpTerm.Substring(1, tmpTerm.Length - 2)
+                Dim CurrentTerm As String = If(tmpTerm.Length > 1, tmpTerm.Substring(1, tmpTerm.Length - 2), "")
                 Dim OperatorlessTerm As String = SimplfyTerm(CurrentTerm)
                 Dim OpenBracketCount As Integer = (From CurrentChar As String In OperatorlessTerm
                                                    Where CurrentChar = "(").Count
@@ -1493,14 +1493,13 @@ Public Class clsFormulaParser
         Next
 
         If Not FirstBracketBegin = -1 And Not FirstBracketEnd = -1 Then
-            ' The substring still includes both brackets; CleanTerm removes them when the inside
-            ' holds no further bracket.
-            Dim tmpSubTerm As String = Term.Term.Substring(FirstBracketBegin, FirstBracketEnd - FirstBracketBegin + 1)
+            ' Only the inside of the pair, without its own brackets.
+            Dim tmpSubTerm As String = Term.Term.Substring(FirstBracketBegin + 1, FirstBracketEnd - FirstBracketBegin - 1)
             tmpSubTerm = CleanTerm(tmpSubTerm)
 
             Dim tmpFunctions As List(Of clsFunction) = TermFunctions(tmpSubTerm)
             If tmpFunctions IsNot Nothing AndAlso tmpFunctions.Count > 0 Then
-                Dim FirstIndex As Integer = Term.Originalterm.IndexOf(tmpSubTerm)
+                Dim FirstIndex As Integer = Term.Originalterm.IndexOf(tmpSubTerm, Math.Max(Term.StartIndex, 0) + FirstBracketBegin + 1)
                 Dim LastIndex As Integer = FirstIndex + tmpSubTerm.Length - 1
                 TermBracket = New clsTerm(Term.Originalterm, Term.Term, tmpSubTerm, FirstIndex, LastIndex, "", "")
             End If
@@ -1606,7 +1605,7 @@ Public Class clsFormulaParser
             ' The chosen text is found in Originalterm ignoring case, so StartIndex and EndIndex
             ' refer to the whole formula of this level, not to Term. Example: in 1 + 2 * 3 the *
             ' wins, and SubTerm is 2 * 3 at positions 4 to 8.
-            Dim tmpIndex0 As Integer = Term.Originalterm.ToUpper.IndexOf(FunctionAndUsedParams.ToUpper)
+            Dim tmpIndex0 As Integer = Term.Originalterm.ToUpper.IndexOf(FunctionAndUsedParams.ToUpper, Math.Max(Term.StartIndex, 0) + UsedStartIndex)
             Dim tmpIndex1 As Integer = tmpIndex0 + FunctionAndUsedParams.Length - 1
             tmpLatestTerm = New clsTerm(Term.Originalterm, Term.Term, FunctionAndUsedParams, tmpIndex0, tmpIndex1, tmpParam2.Value, tmpParam3.Value)
         End If
@@ -1617,7 +1616,7 @@ Public Class clsFormulaParser
     ''' <summary>
     ''' Reads one operand next to the sign, walking left or right one character at a time. A quote
     ''' toggles text mode, and separators inside text are ignored. Spaces right next to the sign are
-    ''' skipped. The operand ends at a separator or at the end of Term. It is trimmed and loses one
+    ''' skipped, and so is a bracket that opens the operand, as in (2) + 1. The operand ends at a separator or at the end of Term. It is trimmed and loses one
     ''' enclosing bracket pair. Example: left of * in 1 + 2 * 3 the walk stops at the space at 3,
     ''' giving 2 with StartIndex 3.
     ''' </summary>
@@ -1679,8 +1678,8 @@ Public Class clsFormulaParser
 
             If Not TextBegin Then
                 If GetParamSeparatedChars.Contains(ActChar) Or UsedPosition = LastPosition Then
-                    If ActChar = " " And ParamPart.Trim.Length = 0 Then
-                        'Führende Leerzeichen sind kein Paramtertrennzeichen!
+                    If (ActChar = " " And ParamPart.Trim.Length = 0) Or ParamPart.Trim = If(IncreaseDecreaseValue > 0, "(", ")") Then
+                        'Führende Leerzeichen und die Klammer, die den Parameter öffnet, sind kein Paramtertrennzeichen!
                     Else
                         ParamPart = ParamPart.Trim
                         'Ist ParamPart selber von ( ) begrenzt?

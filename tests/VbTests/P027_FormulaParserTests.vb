@@ -31,6 +31,20 @@ Public Class P027_FormulaParserTests
     End Sub
 
     <Theory>
+    <InlineData("(1 + (2 * 3))", "7")>
+    <InlineData("((1 + 2) * 3)", "9")>
+    <InlineData("1 + 2 * (1 + 2)", "7")>
+    <InlineData("(2) + 1", "3")>
+    Public Sub NestedBrackets(formula As String, expected As String)
+        Assert.Equal(expected, Parse(formula))
+    End Sub
+
+    <Fact>
+    Public Sub DatesCompareAsDates()
+        Assert.Equal("False", Parse("01.03.2024 < 15.02.2024"))
+    End Sub
+
+    <Theory>
     <InlineData("5 > 3", "True")>
     <InlineData("5 >= 5", "True")>
     <InlineData("1 <= 2", "True")>
