@@ -20,6 +20,10 @@ Public Class SplashForm
             If Not String.IsNullOrWhiteSpace(item(1)) Then lines.Add(item(0) & ": " & item(1))
         Next
         LabelInfo.Text = String.Join(vbNewLine, lines)
+        ' Das Infofeld wächst mit seinen Zeilen, Schaltfläche und Fenster folgen ihm.
+        LabelInfo.Height = Math.Max(LabelInfo.Height, TextRenderer.MeasureText(LabelInfo.Text, LabelInfo.Font, New Size(LabelInfo.Width, 0), TextFormatFlags.WordBreak).Height)
+        ButtonClose.Top = Math.Max(ButtonClose.Top, LabelInfo.Bottom + 6)
+        ClientSize = New Size(ClientSize.Width, ButtonClose.Bottom + 12)
 
         If autoCloseSeconds > 0 Then
             TimerAutoClose.Interval = autoCloseSeconds * 1000
