@@ -1762,7 +1762,8 @@ Public Class clsFormulaParser
 
     ''' <summary>
     ''' Replaces OriginalTerm from StartIndex to EndIndex, both inclusive, by the value. If the
-    ''' replaced part sits directly between ( and ), spaces aside, those brackets are removed too.
+    ''' replaced part sits directly between ( and ), spaces aside, those brackets are removed too,
+    ''' pair by pair while they enclose it, so ((1 + 2)) gives 3.
     ''' They stay when the text before ( ends with a non-operator function sign, because they are
     ''' that call's brackets. Example: 2 * (3 + 4) with 5 to 9 replaced by 7 gives 2 * 7.
     ''' </summary>
@@ -1776,10 +1777,10 @@ Public Class clsFormulaParser
         If StartIndex > 0 Then FirstPart = OriginalTerm.Substring(0, StartIndex)
 
         'Ist der auszutauschende Teil beidseitig mit Klammern begrenzt, dann diese ausschließen
-        If (CheckStringBracketTermination(FirstPart, CheckStringForTerminationSearchDirection.EndOfString) And CheckStringBracketTermination(SecondPart, CheckStringForTerminationSearchDirection.BeginOfString)) Then
+        Do While (CheckStringBracketTermination(FirstPart, CheckStringForTerminationSearchDirection.EndOfString) And CheckStringBracketTermination(SecondPart, CheckStringForTerminationSearchDirection.BeginOfString))
             FirstPart = RemoveStringBracketTermination(FirstPart, CheckStringForTerminationSearchDirection.EndOfString)
             SecondPart = RemoveStringBracketTermination(SecondPart, CheckStringForTerminationSearchDirection.BeginOfString)
-        End If
+        Loop
 
         tmpResult = FirstPart & TermValueToInsert & SecondPart
 
