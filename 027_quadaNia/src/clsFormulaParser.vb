@@ -1363,6 +1363,11 @@ Public Class clsFormulaParser
             RaiseEvent Parsing(Me, New clsParsingEventArg("Ergebnis ermitteln Termteil mit höchster Priorität", ParsingDepth, Term.Originalterm, tmpTermSub.Term, tmpTermSub.SubTerm))
             Term = tmpTermSub.Copy
             Term.Term = CleanTerm(tmpTermSub.SubTerm)
+        Else
+            ' A term without any function that is one value, its brackets aside, is that value:
+            ' ((2)) gives 2, while 5 6 stays an error in CalcTerm.
+            Dim tmpValue As String = Term.Term.Trim(" "c, "("c, ")"c)
+            If TermFunctions(tmpValue).Count = 0 AndAlso tmpValue.IndexOfAny({" "c, "("c, ")"c}) = -1 Then Return SolveQuotations(tmpValue)
         End If
 
         ParsingDepth += 0.1D

@@ -36,6 +36,7 @@ Public Class P027_FormulaParserTests
     <InlineData("1 + 2 * (1 + 2)", "7")>
     <InlineData("(2) + 1", "3")>
     <InlineData("(((1 + 2)))", "3")>
+    <InlineData("((2))", "2")>
     Public Sub NestedBrackets(formula As String, expected As String)
         Assert.Equal(expected, Parse(formula))
     End Sub
