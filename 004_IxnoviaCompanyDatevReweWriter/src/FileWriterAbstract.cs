@@ -44,7 +44,7 @@ namespace Ixnovia.Company.Datev.Rewe.Writer
             List<CSVFieldInfo> cSVFieldInfos = new List<CSVFieldInfo>();
 
             List<CSVModelMapping> cSVModelMappingsForVersion = cSVModelMappings
-                .Where(c => c.FieldVersionInfos.Any(v => v.CSVFileFormatVersion == cSVFileFormatVersion)).ToList();
+                .Where(c => c.FieldVersionInfos.Any(v => v.CSVFileFormatVersion == cSVFileFormatVersion && v.FormatVersion == formatVersion)).ToList();
 
             cSVModelMappingsForVersion = cSVModelMappingsForVersion
                 .Where(c => c.FieldVersionInfos.Any(v => v.FormatVersion == formatVersion)).ToList();
@@ -57,7 +57,7 @@ namespace Ixnovia.Company.Datev.Rewe.Writer
             foreach (CSVModelMapping cSVModelMapping in cSVModelMappingsForVersion)
             {
                 FieldVersionInfo fieldVersionInfo = cSVModelMapping.FieldVersionInfos
-                     .Where(f => f.CSVFileFormatVersion == cSVFileFormatVersion).First();
+                     .Where(f => f.CSVFileFormatVersion == cSVFileFormatVersion && f.FormatVersion == formatVersion).First();
 
                 CSVFieldInfo cSVFieldInfo = new CSVFieldInfo()
                 {
@@ -407,7 +407,7 @@ namespace Ixnovia.Company.Datev.Rewe.Writer
 
             if (datevCSVFieldType == DatevCSVFieldType.Text)
             {
-                rtnValue = "\"" + rtnValue + "\"";
+                rtnValue = "\"" + rtnValue.Replace("\"", "\"\"") + "\"";
             }
             return rtnValue;
         }

@@ -59,7 +59,7 @@ namespace CsTests
 			var record = new AccountingRecord
 			{
 				Amount = 1234.5m, DebitCreditIdentifier = "S", CurrencyCode = "EUR", ExchangeRate = 1.1m, AccountNo = 10000, ContraAccountNo = 8400,
-				Date = new DateTime(2023, 5, 3), DocumentField1 = "RE-1001", Text = "Rechnung Müller", CostQuantity = 2m, SepaMandateReference = "M-7",
+				Date = new DateTime(2023, 5, 3), DocumentField1 = "RE-1001", DocumentField2 = "Lager \"Nord\"", Text = "Rechnung Müller", CostQuantity = 2m, SepaMandateReference = "M-7",
 				DeliveryDate = new DateTime(2023, 4, 15), DocumentInfos = { new AccountingRecordInfo { Type = "Rechnungsnummer", Content = "4711" } }
 			};
 
@@ -73,6 +73,7 @@ namespace CsTests
 			Assert.Equal(new[] { "1234,50", "\"S\"", "\"EUR\"", "1,100000" }, lines[2].Take(4));
 			Assert.Equal("0305", Field(lines, 1, "Belegdatum"));
 			Assert.Equal("\"Rechnung Müller\"", Field(lines, 1, "Buchungstext"));
+			Assert.Equal("\"Lager \"\"Nord\"\"\"", Field(lines, 1, "Belegfeld 2"));
 			Assert.Equal(new[] { "\"Rechnungsnummer\"", "\"4711\"", "\"\"" }, lines[2].Skip(20).Take(3));
 			Assert.Equal(quantity, Field(lines, 1, "Kost-Menge"));
 			Assert.Equal("\"M-7\"", Field(lines, 1, mandateColumn));
