@@ -201,7 +201,7 @@ namespace Ixnovia.Company.Klarna.Communicator
             method = Method.GET;
 
             string url;
-            url = BaseUrl + "settlements/v1/reports/payouts-summary-with-transactions";
+            url = (APITest ? TestBaseUrl : BaseUrl) + "settlements/v1/reports/payouts-summary-with-transactions";
 
             RestClient client = new RestClient(BaseUrl);
             if (Proxy != null)
@@ -450,17 +450,17 @@ namespace Ixnovia.Company.Klarna.Communicator
             {
                 var settlementSummary = new SettlementPayoutsSummaryWithTransactions
                 (
-                    Convert.ToDecimal(parts[0].Replace(".", ",")),
-                    Convert.ToDecimal(parts[1].Replace(".", ",")),
-                    Convert.ToDecimal(parts[2].Replace(".", ",")),
-                    Convert.ToDecimal(parts[3].Replace(".", ",")),
-                    Convert.ToDecimal(parts[4].Replace(".", ",")),
-                    Convert.ToDecimal(parts[5].Replace(".", ",")),
-                    Convert.ToDecimal(parts[6].Replace(".", ",")),
-                    Convert.ToDecimal(parts[7].Replace(".", ",")),
-                    Convert.ToDecimal(parts[8].Replace(".", ",")),
-                    Convert.ToDecimal(parts[9].Replace(".", ",")),
-                    Convert.ToDecimal(parts[10].Replace(".", ",")),
+                    Convert.ToDecimal(parts[0].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[1].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[2].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[3].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[4].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[5].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[6].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[7].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[8].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[9].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[10].Replace(",", "."), CultureInfo.InvariantCulture),
                     parts[11],
                     DateTime.Parse(parts[12], CultureInfo.CurrentCulture, DateTimeStyles.AdjustToUniversal),
                     DateTime.Parse(parts[13], CultureInfo.CurrentCulture, DateTimeStyles.AdjustToUniversal)
@@ -491,17 +491,17 @@ namespace Ixnovia.Company.Klarna.Communicator
             {
                 var settlementPayout = new SettlementPayoutWithTransactions
                 (
-                    Convert.ToDecimal(parts[0].Replace(".", ",")),
-                    Convert.ToDecimal(parts[1].Replace(".", ",")),
-                    Convert.ToDecimal(parts[2].Replace(".", ",")),
-                    Convert.ToDecimal(parts[3].Replace(".", ",")),
-                    Convert.ToDecimal(parts[4].Replace(".", ",")),
-                    Convert.ToDecimal(parts[5].Replace(".", ",")),
-                    Convert.ToDecimal(parts[6].Replace(".", ",")),
-                    Convert.ToDecimal(parts[7].Replace(".", ",")),
-                    Convert.ToDecimal(parts[8].Replace(".", ",")),
-                    Convert.ToDecimal(parts[9].Replace(".", ",")),
-                    Convert.ToDecimal(parts[10].Replace(".", ",")),
+                    Convert.ToDecimal(parts[0].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[1].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[2].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[3].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[4].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[5].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[6].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[7].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[8].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[9].Replace(",", "."), CultureInfo.InvariantCulture),
+                    Convert.ToDecimal(parts[10].Replace(",", "."), CultureInfo.InvariantCulture),
                     parts[11],
                     parts[12],
                     DateTime.Parse(parts[13], CultureInfo.CurrentCulture, DateTimeStyles.AdjustToUniversal),
@@ -542,7 +542,7 @@ namespace Ixnovia.Company.Klarna.Communicator
                     parts[5],
                     parts[6],
                     parts[7],
-                    Convert.ToDecimal(parts[8].Replace(".", ",")),
+                    Convert.ToDecimal(parts[8].Replace(",", "."), CultureInfo.InvariantCulture),
                     parts[9],
                     parts[10],
                     parts[11]

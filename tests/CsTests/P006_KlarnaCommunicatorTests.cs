@@ -60,6 +60,14 @@ namespace CsTests
 		}
 
 		[Fact]
+		public void TestConnection_InTestModeAsksTheTestAddress()
+		{
+			var communicator = new Communicator(User, "falsch", true) { BaseUrl = _server.BaseAddress + "live/", TestBaseUrl = _server.BaseAddress + "klarna/" };
+
+			Assert.ThrowsAny<ArgumentException>(() => communicator.TestConnection(true));
+		}
+
+		[Fact]
 		public void InvalidDateRange_IsRefusedWithItsMessage()
 		{
 			var communicator = Create(Password);
