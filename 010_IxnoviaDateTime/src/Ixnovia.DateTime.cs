@@ -93,7 +93,7 @@ namespace Ixnovia.DateTime
             var calender = 0;
             // Gets the first day of the week of January 4 of the year;
             var wwStart = GetFirstDayOfWeek(new System.DateTime(date.Year, 1, 4));
-            var timespan = date.Subtract(wwStart);
+            var timespan = date.Date.Subtract(wwStart);
             int days;
             if (timespan.Days < 0)// e.g. 01.01.2016
             {
@@ -705,8 +705,8 @@ namespace Ixnovia.DateTime
             while (goFurther)
             {
                 goFurther = false;
-                var yearTo = yearFrom.AddYears(1).AddMonths(-1);
-                yearTo = new System.DateTime(yearTo.Year, yearTo.Month, System.DateTime.DaysInMonth(yearTo.Year, yearTo.Month));
+                var yearTo = yearFrom.AddYears(1);
+                yearTo = new System.DateTime(yearTo.Year, fiscalYearBeginMonth, System.Math.Min(fiscalYearBeginDay, System.DateTime.DaysInMonth(yearTo.Year, fiscalYearBeginMonth))).AddDays(-1);
                 if (yearFrom.Date <= bookingPeriodTo.Date && yearTo.Date >= bookingPeriodFrom.Date)
                 {
                     DateRange range1;

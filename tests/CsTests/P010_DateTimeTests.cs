@@ -32,6 +32,7 @@ namespace CsTests
         [InlineData("15.03.2024", 11)]
         [InlineData("04.01.2016", 1)]
         [InlineData("01.01.2016", 53)]   // belongs to the last week of 2015
+        [InlineData("03.01.2016 12:00", 53)]
         [InlineData("31.12.2024", 1)]    // belongs to the first week of 2025
         [InlineData("28.12.2020", 53)]
         public void IsoCalendarWeek(string date, int week)
@@ -97,6 +98,10 @@ namespace CsTests
             Assert.Equal(D("30.06.2023"), years[0].DateTo);
             Assert.Equal(D("01.07.2023"), years[1].DateFrom);
             Assert.Equal(D("30.06.2024"), years[1].DateTo);
+            // a fiscal year that begins on the 15th ends on the 14th
+            var midMonthYears = DateTimeFunctions.GetFiscalYearsFromBookingPeriod(15, 3, D("01.04.2023"), D("01.04.2024"));
+            Assert.Equal(D("14.03.2024"), midMonthYears[0].DateTo);
+            Assert.Equal(D("15.03.2024"), midMonthYears[1].DateFrom);
             // a short first fiscal year from its own start date up to the regular begin month
             var shortYears = DateTimeFunctions.GetFiscalYearsFromBookingPeriod(7, D("01.03.2023"), D("15.03.2023"), D("01.02.2023"));
             Assert.Equal(D("01.02.2023"), shortYears[0].DateFrom);
