@@ -37,7 +37,7 @@ namespace meltenex.Connectors.Pixi.Exceptions
         {
             get
             {
-                return base.Message + "\n\nThe following namespace(s) have been found:\n"+ String.Join(", ",found_namespaces);
+                return base.Message + "\n\nThe following namespace(s) have been found:\n"+ String.Join(", ",found_namespaces ?? new List<string>());
             }
         }
 
