@@ -96,7 +96,7 @@ namespace meltenex.Connectors.Pixi.Readers
             {
                 if (double.Parse(PixiHelper.GetFieldValue(_e, "Price", ""), CultureInfo.GetCultureInfo("en-US")) != 0)
                 {
-                    return double.Parse(PixiHelper.GetFieldValue(_e, "Summary", ""), CultureInfo.GetCultureInfo("en-US"));
+                    return double.Parse(PixiHelper.GetFieldValue(_e, "Price", ""), CultureInfo.GetCultureInfo("en-US"));
                 }
                 else
                 {
@@ -111,11 +111,11 @@ namespace meltenex.Connectors.Pixi.Readers
             {
                 if (double.Parse(PixiHelper.GetFieldValue(_e, "SupplPrice", ""), CultureInfo.GetCultureInfo("en-US")) != 0)
                 {
-                    return double.Parse(PixiHelper.GetFieldValue(_e, "Summary", ""), CultureInfo.GetCultureInfo("en-US"));
+                    return double.Parse(PixiHelper.GetFieldValue(_e, "SupplPrice", ""), CultureInfo.GetCultureInfo("en-US"));
                 }
                 else
                 {
-                    return double.Parse(PixiHelper.GetFieldValue(_e, "total", ""), CultureInfo.GetCultureInfo("en-US"));  
+                    return double.Parse(PixiHelper.GetFieldValue(_e, "SupplPrice", ""), CultureInfo.GetCultureInfo("en-US"));  
                 }
             }
         }
