@@ -106,6 +106,8 @@ Lager: B</Shop_Note></Row>";
             var item = xml.Root.Element("ORDER_ITEM_LIST").Element("ORDER_ITEM");
             Assert.Equal(("ART-1", "2", "10.5"), (item.Descendants("SUPPLIER_AID").Single().Value, item.Element("QUANTITY").Value, item.Descendants("FULL_PRICE").Single().Value));
             Assert.Equal("1", xml.Root.Element("ORDER_SUMMARY").Element("TOTAL_ITEM_NUM").Value);
+            order.ShippingVendor = "DP";
+            Assert.Equal("DP", XDocument.Parse(order.ToXML()).Descendants("REMARK").Last().Value);
         }
     }
 }

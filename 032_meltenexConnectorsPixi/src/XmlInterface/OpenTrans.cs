@@ -180,7 +180,7 @@ namespace meltenex.Connectors.Pixi.XmlInterface
 
 			System.Xml.XmlElement ShippingvendorRemarksNode = doc.CreateElement("REMARK");
 			ShippingvendorRemarksNode.SetAttribute("type", "shippingvendor");
-			ShippingvendorRemarksNode.AppendChild(doc.CreateTextNode(ShippingVendor.Substring(0,3)));
+			ShippingvendorRemarksNode.AppendChild(doc.CreateTextNode(ShippingVendor.Substring(0, Math.Min(3, ShippingVendor.Length))));
 			OrderInfo.AppendChild(ShippingvendorRemarksNode);
 
 			System.Xml.XmlElement OrderItems = doc.CreateElement("ORDER_ITEM_LIST");
