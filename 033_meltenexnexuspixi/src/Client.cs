@@ -217,6 +217,7 @@ namespace meltenex.nexuspixi
                             : _client.Call<PixiInvoiceline>("pixiGetInvoiceLines", (new { InvoiceNr = invoice.InvoiceNr }))
                         ;
 
+                        int firstArticleRow = table.Rows.Count;
                         double netSum = 0.0;
 
                         foreach (var item in invoiceLines)
@@ -266,6 +267,9 @@ namespace meltenex.nexuspixi
 
                             table.Rows.Add(row);
                         }
+
+                        for (int i = firstArticleRow; i < table.Rows.Count; i++)
+                            table.Rows[i]["TotalNetAmount"] = netSum;
 
                         row["TotalNetAmount"] = netSum;
 
@@ -370,6 +374,7 @@ namespace meltenex.nexuspixi
                             high["NetAmount"] = result.VATBaseLow;
                             high["VATPercent"] = result.VATLowPerc;
                             high["GrossAmount"] = result.VATBaseLow + invoice.VATLow;
+                            high["TotalNetAmount"] = invoice.TotalNoVAT;
                             table.Rows.Add(high);
                         }
                         else

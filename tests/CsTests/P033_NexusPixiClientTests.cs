@@ -27,6 +27,10 @@ namespace CsTests
                 // one row per article line (special lines left out), plus RE-25-0003's voucher line
                 Assert.Equal(new[] { "TEP-200", "BUCH-17", "HOCHB-1", "KISS-40", "DECKE-1", "KERZE-3", "VHCR", "SAAT-5", "TEP-120" },
                     table.Rows.Cast<DataRow>().Select(r => (string)r["ArticleNo"]));
+                // every row of an invoice carries the invoice's net total, in the detailed and in the summary output
+                Assert.All(table.Rows.Cast<DataRow>().GroupBy(r => r["InvoiceNo"]), g => Assert.Single(g.Select(r => r["TotalNetAmount"]).Distinct()));
+                DataTable summary = client.GetInvoices(new DateTime(2025, 1, 1), new DateTime(2025, 2, 28), 2, Client.OUTPUT_TYPE.TYPE_P1);
+                Assert.All(summary.Rows.Cast<DataRow>(), r => Assert.NotEqual(DBNull.Value, r["TotalNetAmount"]));
             }
         }
 
