@@ -216,21 +216,17 @@ Public Class PayPalTransactionItem
     End Sub
 
     ''' <summary>
-    ''' Durch Ersatz von "." zu "," wird ein Pay
-    ''' PalAmount erst mal in ProgrammAmount mit Dezimaltrennzeichen "," umgewandelt! 
+    ''' Wandelt einen PayPalAmount mit Dezimaltrennzeichen "." unabhängig von der Kultur des Rechners in einen Decimal um.
     ''' </summary>
     ''' <param name="PPAmount"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function GetDecFromPayPalAmountString(ByVal PPAmount As String) As Decimal
         Dim dec As Decimal = 0
-        ' Convert.ToDecimal parses with the current culture, so this conversion relies on ","
-        ' being the decimal separator. For example, "12.50" becomes "12,50", which parses to 12.5
-        ' under a German culture.
-        Dim ProgAmountString As String = PPAmount.Replace(".", ",")
+        Dim ProgAmountString As String = PPAmount
         ' An empty or blank amount gives 0 instead of throwing.
         If ProgAmountString.Trim.Length > 0 Then
-            dec = Convert.ToDecimal(ProgAmountString)
+            dec = Convert.ToDecimal(ProgAmountString, CultureInfo.InvariantCulture)
         End If
         Return dec
     End Function

@@ -85,6 +85,20 @@ Public Class P018_PayPalClientTests
     End Sub
 
     <Fact>
+    Public Sub Betraege_AufEinemRechnerMitEnglischerKultur()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("en-US")
+        Try
+            Using server = WebStandIn.WebServer.Start()
+                Dim result = NewClient(server).GetPayPalTransactionItems(#3/1/2024#, #3/6/2024#, Balances("EUR", 100D, "USD", 0D))
+                Assert.Contains(11.59D, result.data.Select(Function(i) i.NetAmount))
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Abbrechen_StopptDenDownload_DerNaechsteLaeuftWieder()
         Using server = WebStandIn.WebServer.Start()
             Dim client = NewClient(server)
