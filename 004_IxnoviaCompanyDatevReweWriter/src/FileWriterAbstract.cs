@@ -46,9 +46,6 @@ namespace Ixnovia.Company.Datev.Rewe.Writer
             List<CSVModelMapping> cSVModelMappingsForVersion = cSVModelMappings
                 .Where(c => c.FieldVersionInfos.Any(v => v.CSVFileFormatVersion == cSVFileFormatVersion && v.FormatVersion == formatVersion)).ToList();
 
-            cSVModelMappingsForVersion = cSVModelMappingsForVersion
-                .Where(c => c.FieldVersionInfos.Any(v => v.FormatVersion == formatVersion)).ToList();
-
             if (cSVModelMappingsForVersion == null || !cSVModelMappingsForVersion.Any())
             {
                 throw new ApplicationException(string.Format(Properties.Resources.errNotSupportedVersionCombination, Convert.ToInt32(cSVFileFormatVersion), formatVersion));
