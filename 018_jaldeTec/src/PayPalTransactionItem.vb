@@ -223,10 +223,9 @@ Public Class PayPalTransactionItem
     ''' <remarks></remarks>
     Private Function GetDecFromPayPalAmountString(ByVal PPAmount As String) As Decimal
         Dim dec As Decimal = 0
-        Dim ProgAmountString As String = PPAmount
         ' An empty or blank amount gives 0 instead of throwing.
-        If ProgAmountString.Trim.Length > 0 Then
-            dec = Convert.ToDecimal(ProgAmountString, CultureInfo.InvariantCulture)
+        If PPAmount.Trim.Length > 0 Then
+            dec = Convert.ToDecimal(PPAmount, CultureInfo.InvariantCulture)
         End If
         Return dec
     End Function
