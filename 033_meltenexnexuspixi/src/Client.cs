@@ -362,6 +362,7 @@ namespace meltenex.nexuspixi
                     }
                     else
                     {
+                        row["TotalNetAmount"] = invoice.TotalNoVAT;
                         if (Math.Abs(invoice.VATHigh) >= 0.01 && Math.Abs(invoice.VATLow) >= 0.01)
                         {
                             DataRow high = table.NewRow();
@@ -374,7 +375,6 @@ namespace meltenex.nexuspixi
                             high["NetAmount"] = result.VATBaseLow;
                             high["VATPercent"] = result.VATLowPerc;
                             high["GrossAmount"] = result.VATBaseLow + invoice.VATLow;
-                            high["TotalNetAmount"] = invoice.TotalNoVAT;
                             table.Rows.Add(high);
                         }
                         else
@@ -384,8 +384,6 @@ namespace meltenex.nexuspixi
                             row["GrossAmount"] = invoice.Total;
                             table.Rows.Add(row);
                         }
-
-                        row["TotalNetAmount"] = invoice.TotalNoVAT;
                     }
                 }
             }
