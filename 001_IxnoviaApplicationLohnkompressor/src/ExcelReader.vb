@@ -48,6 +48,7 @@ Friend Class ExcelReader
 
         fileName = ixnoviaUniversal.Files.SplitFileName(xLSfileName).FileNameWithExtension
         Dim msWorkbook As Microsoft.Office.Interop.Excel.Workbook = excel.Workbooks.Open(xLSfileName)
+        Try
 
         If msWorkbook Is Nothing Then
             isValid = False
@@ -75,7 +76,9 @@ Friend Class ExcelReader
             Next
         End If
 
-        msWorkbook.Close(False, Nothing, Nothing)
+        Finally
+            msWorkbook.Close(False, Nothing, Nothing)
+        End Try
         Return result
     End Function
 
