@@ -364,14 +364,14 @@ Public Class frmMain
 
             InitPath = ""
 
+            InitialWageFile.Title = "Basis-Lohntabelle auswählen"
+            InitialWageFile.Filter = Base.ExcelFilesFilter
+            InitialWageFile.CheckFileExists = True
+            InitialWageFile.Multiselect = False
+
             ' Does the default path exist?
             If Directory.Exists(lastImportPath) Then
-                InitialWageFile.Title = "Basis-Lohntabelle auswählen"
                 InitialWageFile.InitialDirectory = My.Settings.LastImportPath
-                InitialWageFile.Filter = Base.ExcelFilesFilter
-
-                InitialWageFile.CheckFileExists = True
-                InitialWageFile.Multiselect = False
             Else
                 ' default path do not exist any more. Let the windows
                 ' Set the path. This may happen if somebody changes users
@@ -410,6 +410,7 @@ Public Class frmMain
                                    )
 
         Splash.ShowDialog()
+        Splash.Dispose()
 
 
     End Sub
