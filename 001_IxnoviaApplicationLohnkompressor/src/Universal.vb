@@ -11,6 +11,27 @@ Class Universal
 	''' </summary>
 	Private Declare Function GetWindowThreadProcessId Lib "user32" (ByVal hWnd As Integer, ByRef lpdwProcessId As IntPtr) As IntPtr
 
+	Private Declare Function OpenProcessToken Lib "advapi32" (ByVal ProcessHandle As IntPtr, ByVal DesiredAccess As Integer, ByRef TokenHandle As IntPtr) As Boolean
+
+	Private Declare Function CloseHandle Lib "kernel32" (ByVal hObject As IntPtr) As Boolean
+
+	''' <summary>
+	''' Returns the account name (DOMAIN\user) that owns the given process, or Nothing.
+	''' </summary>
+	Private Shared Function GetProcessOwner(proc As Process) As String
+		Dim token As IntPtr = IntPtr.Zero
+		Try
+			If OpenProcessToken(proc.Handle, &H8, token) Then
+				Using identity As New System.Security.Principal.WindowsIdentity(token)
+					Return identity.Name
+				End Using
+			End If
+		Finally
+			If token <> IntPtr.Zero Then CloseHandle(token)
+		End Try
+		Return Nothing
+	End Function
+
 	''' <summary>
 	''' Stellt fest, ob eine MS-Excel-Instanz für den angegebenen Benutzer existiert.
 	''' </summary>
@@ -104,9 +125,11 @@ Class Universal
 			If processes IsNot Nothing AndAlso processes.Length > 0 Then
 				For Each proc As Process In processes
 					Dim isUserProcess As Boolean = False
+					Dim ownerName As String = Nothing
 					If proc.StartInfo IsNot Nothing Then
 						Try
-							If proc.StartInfo.UserName = user Then
+							ownerName = GetProcessOwner(proc)
+							If ownerName IsNot Nothing AndAlso ownerName = user Then
 								isUserProcess = True
 							End If
 						Catch ex As Exception
@@ -114,9 +137,8 @@ Class Universal
 
 						If Not isUserProcess Then
 							Try
-								proc.StartInfo.LoadUserProfile = True
-								If proc.StartInfo.EnvironmentVariables IsNot Nothing AndAlso proc.StartInfo.EnvironmentVariables IsNot Nothing Then
-									Dim envUserName As String = proc.StartInfo.EnvironmentVariables("USERNAME")
+								If ownerName IsNot Nothing Then
+									Dim envUserName As String = ownerName.Substring(ownerName.LastIndexOf("\"c) + 1)
 									If envUserName IsNot Nothing AndAlso user.ToLower.EndsWith(envUserName.ToLower) Then
 										isUserProcess = True
 									End If
