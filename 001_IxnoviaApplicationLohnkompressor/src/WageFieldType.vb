@@ -1,7 +1,6 @@
 Friend Enum WageFieldType
 	''' <summary>
-	''' Known types run from 1 to 9. Since 0 is undefined, an unassigned field holds no valid
-	''' member.
+	''' Known types run from 1 to 9. An unassigned field holds Unknown.
 	''' </summary>
 	Unknown = -1
 	PersonalNo = 1

@@ -13,6 +13,6 @@ Class WageHeaderColumnInfo
     Friend Property OriginalCellValue As Object = Nothing
     ''' <summary>1-basierter Zeilenzähler.</summary>
     Friend Property Row As Integer = 0
-    Friend Property WageFieldType As WageFieldType = WageFieldType
+    Friend Property WageFieldType As WageFieldType = WageFieldType.Unknown
 
 End Class
