@@ -306,11 +306,18 @@ Public Class Connector
                 Throw
             End If
         End Try
-        SReadStream = HttpWebResponse.GetResponseStream()
-        Dim StreamReader As IO.StreamReader = New IO.StreamReader(SReadStream, Encoding.UTF8)
-        sWSDL = StreamReader.ReadToEnd()
-        StreamReader.Close()
-        StreamReader.Dispose()
+        Try
+            SReadStream = HttpWebResponse.GetResponseStream()
+            Dim StreamReader As IO.StreamReader = New IO.StreamReader(SReadStream, Encoding.UTF8)
+            sWSDL = StreamReader.ReadToEnd()
+            StreamReader.Close()
+            StreamReader.Dispose()
+        Finally
+            If SReadStream IsNot Nothing Then
+                SReadStream.Close()
+            End If
+            HttpWebResponse.Close()
+        End Try
 
         If sWSDL.Trim().Length = 0 Then
             Throw New InvalidConnectionParametersException("WSDL-Datei wurde nicht empfangen. Die URL verweist nicht auf eine PIXI-API.")
@@ -675,7 +682,7 @@ Public Class Connector
             If DateFrom.Date > DateTo.Date Then
                 Throw New ArgumentException("DateFrom is not allowed to be greater than DateTo")
             End If
-            If DateTo.Date = Now.Date Then
+            If DateTo.Date >= Now.Date Then
                 Throw New ArgumentException("Maximum value for DateTo is " + Now.AddDays(-1).Date.ToString)
             End If
 

@@ -84,6 +84,14 @@ Public Class P008_PixiConnectorTests
         Assert.Equal(1, count)
     End Sub
 
+    <Fact>
+    Public Sub GetInvoicesAsNreiFile_RefusesAnEndDateAfterToday()
+        Using connector As New Connector(_Uri, "apiuser", "Geheim1", 10)
+            Assert.StartsWith("Maximum value for DateTo is ", Assert.Throws(Of ArgumentException)(Function() connector.GetInvoicesAsNreiFile(#1/1/2025#, Today.AddDays(1), _File)).Message)
+        End Using
+        Assert.False(File.Exists(_File))
+    End Sub
+
     ''' <summary>One line of the export: Base64 of IV and AES-CBC cipher text under the connector's key (16 zero bytes).</summary>
     Private Shared Function Decrypt(line As String) As String
         Dim data = Convert.FromBase64String(line)
