@@ -4,11 +4,11 @@ Friend Enum QueryTypes
     CreditNotesForOneCompany = 2
 
     ''' <summary>
-    ''' Both payment kinds share value 4, so they compare equal and cannot be told apart at run
+    ''' Each payment kind has its own value, so they can be told apart at run
     ''' time.
     ''' </summary>
     InvoicePayments = 4
-    CreditNotesPayments = 4
+    CreditNotesPayments = 3
 
     Companies = 5
     TrackingNumbers = 6
