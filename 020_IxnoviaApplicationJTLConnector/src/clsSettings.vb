@@ -495,7 +495,7 @@ Friend Class clsUniversal
                             Case GetType(System.Boolean).Name
                                 ' Booleans are shown as "x" for True and left blank for False.
                                 DataObject(irow, icol) = ""
-                                If Convert.ToBoolean(dr(tc.ColumnName)) Then
+                                If Not dr.IsNull(tc.ColumnName) AndAlso Convert.ToBoolean(dr(tc.ColumnName)) Then
                                     DataObject(irow, icol) = "x"
                                 End If
 
