@@ -261,6 +261,8 @@ Friend Class clsJTLConnectorBase
                     Case ExportFormats.NREI
                         ExportFileName = ExportFileName & ".nrei"
                         InvoicesCount = Connector.GetInvoicesAsNreiFile(SelectedCompanies, DateFrom, DateTo, ExportFileName)
+                    Case Else
+                        Throw New ArgumentException("Das gewählte Exportformat wird nicht unterstützt.")
                 End Select
             Finally
                 SQLTransactProtocol = Connector.SQLProtocol
@@ -614,9 +616,9 @@ Friend Class clsJTLConnectorBase
                                Settings.SettingsRow.UserName,
                                Settings.SettingsRow.Password,
                                5)
+                            Dim JTLCompaniesList As List(Of dtsJTL.tabJTLCompaniesRow) = Connector.GetJTLCompaniesAsDataTable.Where(Function(CurrentJTLCompany) CurrentJTLCompany.JTLCompanyID = CompanyID).ToList
                             Result.MessageID = -1
                             CompanyIDValid = True
-                            Dim JTLCompaniesList As List(Of dtsJTL.tabJTLCompaniesRow) = Connector.GetJTLCompaniesAsDataTable.Where(Function(CurrentJTLCompany) CurrentJTLCompany.JTLCompanyID = CompanyID).ToList
 
                             If JTLCompaniesList Is Nothing OrElse JTLCompaniesList.Count = 0 Then
                                 Result.MessageID = 30
