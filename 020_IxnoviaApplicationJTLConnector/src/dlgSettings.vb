@@ -97,6 +97,7 @@ Friend Class dlgSettings
     SQLServerWizard = New dlgSQLServerWizard(_Settings.Parent)
     If SQLServerWizard.ShowDialog() = DialogResult.OK Then
       TextBoxSQLServerName.Text = SQLServerWizard.SelectedSQLServerName
+      TextBoxSQLServerName.DataBindings(0).WriteValue()
     End If
     ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
     SQLServerWizard.Close()
@@ -120,16 +121,17 @@ Friend Class dlgSettings
     Browser.Description = "Exportpfad auswählen"
     If Browser.ShowDialog = DialogResult.OK Then
       TextBoxExportPath.Text = Browser.SelectedPath
-      TextBox_Validating(Me, New System.ComponentModel.CancelEventArgs)
+      TextBox_Validating(TextBoxExportPath, New System.ComponentModel.CancelEventArgs)
       ' Pushes the chosen path into the settings row at once. Setting Text from code does not
       ' raise Validating, which is when the binding normally writes back.
       TextBoxExportPath.DataBindings(0).WriteValue()
     End If
+    Browser.Dispose()
   End Sub
 
  
   Private Sub ButtonTestConnection_Click(sender As System.Object, e As System.EventArgs) Handles ButtonTestConnection.Click
-    If IsFormValid(False, Nothing) = -1 Then
+    If SetErrors(Nothing) = -1 Then
 
       Try
         ' The test always uses a fixed 5-second wait, not the value in the timeout box. Any
