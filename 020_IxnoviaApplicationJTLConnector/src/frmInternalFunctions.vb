@@ -63,7 +63,7 @@ Friend Class frmInternalFunctions
             My.Computer.Clipboard.SetText(_Connector.SQLTransactProtocol)
             MsgBox("SQLProtokoll wurde in die Zwischenablage gestellt!")
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
