@@ -180,6 +180,7 @@ Public Class frmMain
 
         'Den Dialog anzeigen.
         frmSplash.ShowDialog(Me)
+        frmSplash.Dispose()
     End Sub
 
     Private Sub ToolStripButtonInfo_Click(sender As Object, e As EventArgs) Handles ToolStripButtonInfo.Click
@@ -426,12 +427,14 @@ Public Class frmMain
             End If
         Catch ex As Exception
             ListBoxJTLMandates.Text = "Auswahl nicht möglich - Keine Verbindung zur JTL-Datenbank."
+            _InitializingListBoxCompanies = False
+            Exit Sub
         End Try
 
         'Unsauber - Der selectionchanged hat nicgt funktioniert.
         _InitializingListBoxCompanies = False
         ' Runs the handler once by hand after the flag is cleared, so JTLCompanyIDs matches the
-        ' checked items. If there are no companies or the load failed, nothing is checked and
+        ' checked items. If there are no companies, nothing is checked and
         ' JTLCompanyIDs becomes an empty string.
         ListBoxJTLMandates_SelectedIndexChanged(Me, EventArgs.Empty)
     End Sub
