@@ -592,7 +592,7 @@ Public Class Document
     Private m_displayDate As String
 
     ''' <summary>
-    ''' GetOrderId reads this list and fails when it is Nothing.
+    ''' GetOrderId reads this list and returns -1 when it is Nothing.
     ''' </summary>
     Public Property references() As List(Of DocumentReference)
         Get
@@ -609,9 +609,11 @@ Public Class Document
     ''' </summary>
     ''' <returns>The order ID of the document's order if available, otherwise -1.</returns>
     Public Function GetOrderId() As Integer
-        ' Throws NullReferenceException when references is Nothing, because Where is called on
-        ' it directly. Only the first reference whose type equals "order" is used, and any
-        ' later ones are ignored.
+        ' Returns -1 when references is Nothing. Only the first reference whose type equals
+        ' "order" is used, and any later ones are ignored.
+        If references Is Nothing Then
+            Return -1
+        End If
         Dim value As String = references.Where(Function(r) r.type = "order").Select(Function(r) r.value).FirstOrDefault()
         ' A missing order reference, or one with an empty or Nothing value, yields -1 rather
         ' than 0.
