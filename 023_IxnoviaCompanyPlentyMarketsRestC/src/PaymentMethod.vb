@@ -27,7 +27,7 @@ Public Class PaymentMethod
         If (obj Is Nothing) Then Return False
         Dim memberPaymentMethod As PaymentMethod = TryCast(obj, PaymentMethod)
         If (memberPaymentMethod IsNot Nothing) Then
-            Return Me.id.Equals(memberPaymentMethod.id) AndAlso Me.pluginKey.Equals(memberPaymentMethod.pluginKey) AndAlso Me.paymentKey.Equals(memberPaymentMethod.paymentKey) AndAlso Me.name.Equals(memberPaymentMethod.name)
+            Return Me.id.Equals(memberPaymentMethod.id) AndAlso String.Equals(Me.pluginKey, memberPaymentMethod.pluginKey) AndAlso String.Equals(Me.paymentKey, memberPaymentMethod.paymentKey) AndAlso String.Equals(Me.name, memberPaymentMethod.name)
         End If
         Return False
     End Function
