@@ -316,17 +316,17 @@ Public MustInherit Class PlentyMarketsClientBase
         _RetryAfterString = GetHeader(response, "retry-after")
 
         ' Convert values to integers 
-        Integer.TryParse(_LongPeriodLimitString, _LongPeriodLimit)
-        Integer.TryParse(_LongPeriodDecayString, _LongPeriodDecay)
-        Integer.TryParse(_LongPeriodCallsLeftString, _LongPeriodCallsLeft)
-        Integer.TryParse(_ShortPeriodLimitString, _ShortPeriodLimit)
-        Integer.TryParse(_ShortPeriodDecayString, _ShortPeriodDecay)
-        Integer.TryParse(_ShortPeriodCallsLeftString, _ShortPeriodCallsLeft)
-        Integer.TryParse(_RetryAfterString, _RetryAfterSeconds)
+        If Not Integer.TryParse(_LongPeriodLimitString, _LongPeriodLimit) Then _LongPeriodLimit = -1
+        If Not Integer.TryParse(_LongPeriodDecayString, _LongPeriodDecay) Then _LongPeriodDecay = -1
+        If Not Integer.TryParse(_LongPeriodCallsLeftString, _LongPeriodCallsLeft) Then _LongPeriodCallsLeft = -1
+        If Not Integer.TryParse(_ShortPeriodLimitString, _ShortPeriodLimit) Then _ShortPeriodLimit = -1
+        If Not Integer.TryParse(_ShortPeriodDecayString, _ShortPeriodDecay) Then _ShortPeriodDecay = -1
+        If Not Integer.TryParse(_ShortPeriodCallsLeftString, _ShortPeriodCallsLeft) Then _ShortPeriodCallsLeft = -1
+        If Not Integer.TryParse(_RetryAfterString, _RetryAfterSeconds) Then _RetryAfterSeconds = -1
     End Sub
 
     Private Function GetHeader(ByVal response As RestSharp.IRestResponse, ByVal headerName As String) As String
-        Dim value As Object = (From h As RestSharp.Parameter In response.Headers Where h.Name = headerName Select headerValue = h.Value).FirstOrDefault
+        Dim value As Object = (From h As RestSharp.Parameter In response.Headers Where String.Equals(h.Name, headerName, System.StringComparison.OrdinalIgnoreCase) Select headerValue = h.Value).FirstOrDefault
         If value IsNot Nothing Then
             Return value.ToString
         Else
