@@ -329,7 +329,7 @@ Public Class PlentyToNrei
                                     ' Invariant culture keeps a "." decimal point, so SSID
                                     ' compares the same way against referrer patterns on any
                                     ' machine.
-                                    ssID = Convert.ToDecimal(jOrderItem("referrer")("id")).ToString(CultureInfo.InvariantCulture)
+                                    ssID = If(Convert.ToString(jOrderItem("referrer")("id")) = "", "0", Convert.ToDecimal(jOrderItem("referrer")("id")).ToString(CultureInfo.InvariantCulture))
                                     ssName = Convert.ToString(jOrderItem("referrer")("name"))
                                 End If
                             Else
@@ -844,7 +844,7 @@ Public Class PlentyToNrei
 
             ' Bugfix 07.08.2019: Der Plentymarkets vatRate enthält nicht immer den richtigen Wert.
             ' Richtig ist hier, für bestimmte Typen von vatRate mit 0% zu rechnen.
-            If jItem("vatRate")?.ToString().Length = 0 Then
+            If String.IsNullOrEmpty(jItem("vatRate")?.ToString()) Then
                 Select Case GetItemTypeFromOrderItem(jItem, result, itemPos)
                     Case OrderItemType.ShippingCosts ' Fall 6
                         itemPos.AVatP = ReplaceShippingAmountVATRateNullValue '99%

@@ -47,6 +47,24 @@ Public Class P023_PlentyToNreiTests
     End Sub
 
     <Fact>
+    Public Sub Get_Documents_From_Json_File_EmptyReferrerIdAndShippingWithoutVatRate()
+        Dim json = Newtonsoft.Json.Linq.JObject.Parse(File.ReadAllText(JsonFile))
+        Dim items = json("data")(0)("orders")(0)("orderItems")
+        CType(items(0), Newtonsoft.Json.Linq.JObject).Remove("vatRate")
+        items(1)("referrer")("id") = ""
+        Dim changedFile As String = Path.Combine(Path.GetTempPath(), "P023_" & Guid.NewGuid().ToString("N") & ".json")
+        File.WriteAllText(changedFile, json.ToString())
+        Try
+            Dim re = PlentyToNrei.Get_Documents_From_Json_File(changedFile, {"delivery_note"}, {2}, True, Nothing, False).First()
+
+            Assert.Equal({"RE-1001", "0", "99"}, {re.Hdr.INo, re.Hdr.SSID, re.InvcPstns(0).AVatP.ToString("0")})
+            Assert.StartsWith("Ungültiges Dokument: Steuersatz fehlt in Versandkosten-Position.", re.ValidationMessage)
+        Finally
+            File.Delete(changedFile)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Get_Documents_From_Json_File_ReferrerPattern_KeepsMatchesAndInvalidDocuments()
         Dim invoices = PlentyToNrei.Get_Documents_From_Json_File(JsonFile, {"delivery_note"}, Nothing, False, {"4.*"}, False)
 
