@@ -220,12 +220,11 @@ Namespace Functions
         Public Function GetSignatureResultDataType(ByVal ParamDataTypes As List(Of Type)) As Type
             ' Returns Nothing when no signature matches.
             Dim ResultDatatype As Type = Nothing
-            ' A signature matches when every given type occurs somewhere in its parameter list,
-            ' ignoring order and count, or when it lists Object anywhere. Example: {Integer}
-            ' matches both {Integer} and {Integer, String}, and an empty list matches every
-            ' signature.
+            ' A signature matches when the given types equal its parameter list in order and
+            ' count, or when it lists Object anywhere. Example: {Integer} matches {Integer} but
+            ' not {Integer, String}.
             Dim SignatureList As List(Of clsFunctionParameterSignature) =
-                ParameterDataTypeSignatures.Where(Function(CurrentSignature) Not ParamDataTypes.Except(CurrentSignature.ParameterDataTypes).Any OrElse
+                ParameterDataTypeSignatures.Where(Function(CurrentSignature) ParamDataTypes.SequenceEqual(CurrentSignature.ParameterDataTypes) OrElse
                                                          CurrentSignature.ParameterDataTypes.Contains(GetType(Object))).ToList
 
             If Not SignatureList Is Nothing Then

@@ -55,8 +55,8 @@ Namespace Functions
             _Name = Name
             ' The list is kept by reference, so later changes by the caller change this signature,
             ' and emptying it gets past the check above. Its first entry is the type
-            ' clsGetOperators matches a value against, while GetSignatureResultDataType ignores
-            ' order.
+            ' clsGetOperators matches a value against, while GetSignatureResultDataType compares
+            ' the whole list in order.
             _ParameterDataTypes = ParameterDataTypes
             _ResultType = ResultType
         End Sub
