@@ -124,7 +124,7 @@ Imports System.Linq
 
         If _points.Count > 0 Then
             If (NewSupportingPoint.X > _points.Last.X) AndAlso (NewSupportingPoint.Y <> 0) Then
-                Throw new NoValidFuzzySetException("Der y-Wert der letzten Koordinate muss gleich 0 sein.", _points.First.Y, "y")
+                Throw new NoValidFuzzySetException("Der y-Wert der letzten Koordinate muss gleich 0 sein.", NewSupportingPoint.Y, "y")
             End If
         End If
         _points.Add(NewSupportingPoint)
@@ -189,9 +189,9 @@ Imports System.Linq
         Next
         x_list.Sort()
 
-        ' The lowest x keeps the y of the point it came from. Later repeats of an x are adjacent
+        ' The lowest x also gets the larger of the two mapped values. Later repeats of an x are adjacent
         ' after sorting and are added once.
-        return_list.Add(x_list(0))
+        return_list.Add(New SupportingPoint(x_list(0).X, Math.Max(set1.GetMappedValue(x_list(0).X), set2.GetMappedValue(x_list(0).X))))
         Dim last As Double = x_list(0).X
         For Each point In x_list
             If last <> point.X Then
@@ -219,7 +219,7 @@ Imports System.Linq
     ''' throws ArgumentOutOfRangeException.
     ''' </summary>
     Friend Function GetInterval(ByVal i As Integer) As PointSetInterval
-        If i > _points.Count - 2 OrElse i < 0 Then Throw new ArgumentOutOfRangeException("Für den Index " & i.ToString & " existiert kein Interval. Der Index muss zwischen 0 und Stützstellenanzahl -2 liegen.")
+        If i > _points.Count - 2 OrElse i < 0 Then Throw new ArgumentOutOfRangeException("i", "Für den Index " & i.ToString & " existiert kein Interval. Der Index muss zwischen 0 und Stützstellenanzahl -2 liegen.")
         Return New PointSetInterval(GetSupportingPoint(i), GetSupportingPoint(i + 1))
     End Function
 

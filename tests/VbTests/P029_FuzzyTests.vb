@@ -85,6 +85,9 @@ Public Class P029_FuzzyTests
         Dim merged = PointSet.MergeSets(New PointSet("a", Points(0, 0, 1, 1, 2, 0)), New PointSet("b", Points(1, 0, 2, 1, 3, 0)))
         Assert.Equal({"0:0", "1:1", "1.5:0.5", "2:1", "3:0"}, merged.Points.Select(Function(p) p.X.ToString(CultureInfo.InvariantCulture) & ":" & p.Y.ToString(CultureInfo.InvariantCulture)))
         Assert.Equal(0.75, merged.GetMappedValue(2.25), 9)
+        ' A set that starts with y 1 at the common lowest x gives the merge its value there.
+        merged = PointSet.MergeSets(New PointSet("c", Points(0, 0, 2, 1, 4, 0)), New PointSet("d", Points(0, 1, 1, 0)))
+        Assert.Equal(1.0, merged.Points(0).Y)
     End Sub
 
     <Fact>
