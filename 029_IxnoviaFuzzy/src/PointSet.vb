@@ -189,10 +189,9 @@ Imports System.Linq
         Next
         x_list.Sort()
 
-        ' The lowest x also gets the larger of the two mapped values. Later repeats of an x are adjacent
-        ' after sorting and are added once.
-        return_list.Add(New SupportingPoint(x_list(0).X, Math.Max(set1.GetMappedValue(x_list(0).X), set2.GetMappedValue(x_list(0).X))))
-        Dim last As Double = x_list(0).X
+        ' Each x, the lowest included, gets the larger of the two mapped values. Repeats of an x are
+        ' adjacent after sorting and are added once. NaN equals no x, so the lowest x is added too.
+        Dim last As Double = Double.NaN
         For Each point In x_list
             If last <> point.X Then
                 Dim set1Value As Double = set1.GetMappedValue(point.X)
