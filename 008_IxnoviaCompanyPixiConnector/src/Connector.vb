@@ -313,9 +313,6 @@ Public Class Connector
             StreamReader.Close()
             StreamReader.Dispose()
         Finally
-            If SReadStream IsNot Nothing Then
-                SReadStream.Close()
-            End If
             HttpWebResponse.Close()
         End Try
 
