@@ -476,7 +476,7 @@ namespace Ixnovia.Company.Datev.Rewe.Writer
             AddFieldVersionInfo(cSVModelMapping, CSVFileFormatVersion.v7_00, 5, 158);
             this.CSVModelMappings.Add(cSVModelMapping);
 
-            cSVModelMapping = new CSVModelMapping("Versandzusatz (Rechnungsadresse)", nameof(BusinessPartner.IndividualShippingInformation));
+            cSVModelMapping = new CSVModelMapping("Versandzusatz (Rechnungsadresse)", nameof(BusinessPartner.IndividualShippingInformationInvoice));
             AddFieldVersionInfo(cSVModelMapping, CSVFileFormatVersion.v5_10, 4, 159);
             AddFieldVersionInfo(cSVModelMapping, CSVFileFormatVersion.v7_00, 5, 159);
             this.CSVModelMappings.Add(cSVModelMapping);
@@ -626,7 +626,7 @@ namespace Ixnovia.Company.Datev.Rewe.Writer
             AddFieldVersionInfo(cSVModelMapping, CSVFileFormatVersion.v7_00, 5, 253, DatevCSVFieldType.Number);
             this.CSVModelMappings.Add(cSVModelMapping);
 
-            cSVModelMapping = new CSVModelMapping("Mahnfrist 3", nameof(BusinessPartner.DunningPeriodDays3));
+            cSVModelMapping = new CSVModelMapping("Letzte Frist", nameof(BusinessPartner.DunningPeriodDaysLast));
             AddFieldVersionInfo(cSVModelMapping, CSVFileFormatVersion.v7_00, 5, 254, DatevCSVFieldType.Number);
             this.CSVModelMappings.Add(cSVModelMapping);
 

@@ -88,7 +88,8 @@ namespace CsTests
 			var partner = new BusinessPartner
 			{
 				AccountNo = 10000, NameEnterprise = "Müller GmbH", City = "Nürnberg", ValidFrom = new DateTime(2023, 1, 1), ValidTo = new DateTime(2023, 12, 31),
-				DunningPeriodDays1 = 10, DunningPeriodDays2 = 20, DunningTexts = { 3 }, SepaMandateReferences = { "M-1", "M-2" }, IsInsolvent = true,
+				DunningPeriodDays1 = 10, DunningPeriodDays2 = 20, DunningPeriodDays3 = 30, DunningPeriodDaysLast = 40,
+				IndividualShippingInformation = "Bote", IndividualShippingInformationInvoice = "Post", DunningTexts = { 3 }, SepaMandateReferences = { "M-1", "M-2" }, IsInsolvent = true,
 				Banks =
 				{
 					new Bank { Iban = "DE02760501010000000001", ValidFrom = new DateTime(2023, 1, 1), ValidTo = new DateTime(2024, 12, 31) },
@@ -107,6 +108,10 @@ namespace CsTests
 			Assert.Equal("31122023", Field(lines, 1, "Adresse Gültig bis"));
 			Assert.Equal("10", Field(lines, 1, "Mahnfrist 1"));
 			Assert.Equal("20", Field(lines, 1, "Mahnfrist 2"));
+			Assert.Equal("30", Field(lines, 1, "Mahnfrist 3"));
+			Assert.Equal("40", Field(lines, 1, "Letzte Frist"));
+			Assert.Equal("\"Bote\"", Field(lines, 1, "Versandzusatz"));
+			Assert.Equal("\"Post\"", Field(lines, 1, "Versandzusatz (Rechnungsadresse)"));
 			Assert.Equal("01012023", Field(lines, 1, "Bankverb. 1 Gültig von"));
 			Assert.Equal("31122024", Field(lines, 1, "Bankverb. 1 Gültig bis"));
 			Assert.Equal("\"DE02120300000000202051\"", Field(lines, 1, "IBAN-Nr. 2"));

@@ -95,6 +95,7 @@ namespace Ixnovia.Company.Datev.Rewe.Model.V2
         public string PostalCodeInvoice { get; set; }
         public string CityInvoice { get; set; }
         public string CountryCodeInvoice { get; set; }
+        public string IndividualShippingInformationInvoice { get; set; }
         public string AddressAppendixInvoice { get; set; }
         public string AdditionalDeliveryTextInvoice1 { get; set; }
         public string AdditionalDeliveryTextInvoice2 { get; set; }
@@ -125,5 +126,6 @@ namespace Ixnovia.Company.Datev.Rewe.Model.V2
         public int? DunningPeriodDays1 { get; set; }
         public int? DunningPeriodDays2 { get; set; }
         public int? DunningPeriodDays3 { get; set; }
+        public int? DunningPeriodDaysLast { get; set; }
     }
 }
