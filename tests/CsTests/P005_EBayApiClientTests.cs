@@ -67,6 +67,15 @@ namespace CsTests
         }
 
         [Fact]
+        public async Task DownloadPayoutsAsCSV_PayoutWithoutTransactions_WritesNoFileAndGoesOn()
+        {
+            var client = new EBayApiClient("beispiel-refresh-token", _folder) { SellerName = "beispiel-haendler" };
+
+            Assert.Empty(await client.DownloadPayoutsAsCSV(new DateTime(2024, 5, 1), new DateTime(2024, 5, 31)));
+            Assert.Single(await client.DownloadPayoutsAsCSV(new DateTime(2024, 4, 1), new DateTime(2024, 5, 31)));
+        }
+
+        [Fact]
         public async Task TestConnection_RefusedRefreshToken_ThrowsTheTokenEndpointsError()
         {
             var client = new EBayApiClient("abgelaufener-token", _folder);

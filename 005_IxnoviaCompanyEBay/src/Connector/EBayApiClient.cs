@@ -596,7 +596,7 @@ namespace Ixnovia.Company.EBay.Connector
                 var s = $"ebay Payouts werden abgerufen .... ({(progress + 1).ToString()} von {payoutsTask.Result.Count.ToString()})";
                 OnProcessProgress(1, s, ref cancel);
                 var nexusValues = AccumulateNexusValues(payout, transactionsTask);
-                result.Add(ExportValuesAsCSV(reportsSince, reportsUntil, nexusValues));
+                if (nexusValues.Count > 0) result.Add(ExportValuesAsCSV(reportsSince, reportsUntil, nexusValues));
                 progress++;
             }
 
