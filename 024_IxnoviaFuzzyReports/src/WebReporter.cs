@@ -16,7 +16,8 @@ namespace Ixnovia.Fuzzy.Reports
 
 		public WebReporter(int port)
 		{
-			_TempPath = Path.GetTempPath();
+			// Only the reports' own folder is served under /temp, not the whole temp folder.
+			_TempPath = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "IxnoviaFuzzyReports")).FullName;
 			_IsRunning = false;
 			_UrlBase = String.Format("http://localhost:{0}/", port);
 			StartServer();
@@ -46,7 +47,7 @@ namespace Ixnovia.Fuzzy.Reports
 			string template = File.ReadAllText(Path.Combine(templatesPath, "Regulator.html"));
 			RegulatorModel model = new RegulatorModel { Explanations = explanations, InputValues = inputValues, Regulator = reg };
 			string result = Razor.Parse(template, model, "regulator");
-			string outputFile = Path.GetTempFileName().Replace(".tmp", ".html");
+			string outputFile = Path.Combine(_TempPath, Path.GetFileName(Path.GetTempFileName()).Replace(".tmp", ".html"));
 			File.WriteAllText(outputFile, result);
 
 			string url = Path.GetFileName(outputFile);
@@ -64,7 +65,7 @@ namespace Ixnovia.Fuzzy.Reports
 				Ys = string.Join(",", ps.Points.Select(point => point.Y.ToString(System.Globalization.CultureInfo.InvariantCulture)).ToArray())
 			};
 			string result = Razor.Parse(template, model, "fuzzySet");
-			string outputFile = Path.GetTempFileName().Replace(".tmp", ".html");
+			string outputFile = Path.Combine(_TempPath, Path.GetFileName(Path.GetTempFileName()).Replace(".tmp", ".html"));
 			File.WriteAllText(outputFile, result);
 
 			string url = Path.GetFileName(outputFile);
@@ -82,7 +83,7 @@ namespace Ixnovia.Fuzzy.Reports
 				CurrentX = currentValue.ToString(System.Globalization.CultureInfo.InvariantCulture)
 			};
 			string result = Razor.Parse(template, model, "fuzzySetWithValue");
-			string outputFile = Path.GetTempFileName().Replace(".tmp", ".html");
+			string outputFile = Path.Combine(_TempPath, Path.GetFileName(Path.GetTempFileName()).Replace(".tmp", ".html"));
 			File.WriteAllText(outputFile, result);
 
 			string url = Path.GetFileName(outputFile);

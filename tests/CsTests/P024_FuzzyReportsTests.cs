@@ -88,7 +88,11 @@ namespace CsTests
 				page = client.DownloadString(reporter.CreateReport(Kalt, 5.5));
 				Assert.Contains("<line x1=\"5.5\"", page);
 				Assert.Contains("Fuzzy-Berichte", client.DownloadString("http://localhost:" + port + "/"));
-				Assert.Equal(HttpStatusCode.NotFound, ((HttpWebResponse)Assert.Throws<WebException>(() => client.DownloadString("http://localhost:" + port + "/temp/fehlt.html")).Response).StatusCode);
+				string other = Path.GetTempFileName();
+				File.WriteAllText(other, "fremd");
+				foreach (string missing in new[] { "fehlt.html", Path.GetFileName(other) })
+					Assert.Equal(HttpStatusCode.NotFound, ((HttpWebResponse)Assert.Throws<WebException>(() => client.DownloadString("http://localhost:" + port + "/temp/" + missing)).Response).StatusCode);
+				File.Delete(other);
 			}
 			Assert.Throws<WebException>(() => client.DownloadString("http://localhost:" + port + "/"));
 		}
