@@ -85,4 +85,16 @@ Public Class P023_PlentyMarketsClientTests
         Assert.True(failed)
     End Sub
 
+    <Fact>
+    Public Sub Login_IgnoreSslErrors_AcceptsACertificateWithErrors()
+        Dim client As New PlentyMarketsClient(_server.BaseAddress & "plenty/") With {.IgnoreSslErrors = True}
+        Try
+            client.Login("backend-demo", "geheim")
+
+            Assert.True(Net.ServicePointManager.ServerCertificateValidationCallback(Nothing, Nothing, Nothing, Net.Security.SslPolicyErrors.RemoteCertificateChainErrors))
+        Finally
+            Net.ServicePointManager.ServerCertificateValidationCallback = Nothing
+        End Try
+    End Sub
+
 End Class
