@@ -304,7 +304,8 @@ Public Class PayPalClient
             Me._processEventArg.SetCancel(False)
             Throw ex
         Finally
-            Me._client.Close()
+            ' A faulted client cannot be closed, only aborted.
+            If Me._client.State = CommunicationState.Faulted Then Me._client.Abort() Else Me._client.Close()
             Me._lockDownload.Release()
         End Try
     End Function
@@ -991,7 +992,7 @@ Public Class PayPalClient
     Protected Overridable Sub Dispose(disposing As Boolean)
         If Not disposedValue Then
             If disposing Then
-                Me._client.Close()
+                If Me._client IsNot Nothing Then Me._client.Close()
                 Me._password.Dispose()
             End If
         End If

@@ -81,6 +81,8 @@ Public Class P018_PayPalClientTests
             Dim noBalance = Assert.Throws(Of PayPalClient.PayPalClientException)(
                 Sub() NewClient(server).GetPayPalTransactionItems(#3/3/2024#, #3/4/2024#, Balances("EUR", 0D)))
             Assert.Equal("Für den Währungscode USD wurde kein Startsaldo übergeben.", noBalance.Message)
+            ' a client that never downloaded has no SOAP client to close
+            NewClient(server).Dispose()
         End Using
     End Sub
 
