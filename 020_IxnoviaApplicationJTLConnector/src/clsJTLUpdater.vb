@@ -425,7 +425,7 @@ Friend Class clsJTLUpdater
 				tabSettings.Rows(0).Item("ExportFormat") = ExportFormats.CSV
 			End If
 			If Me.ColumnExists(tabSettings, "JTLCompanyIDs") = False Then
-				tabSettings.Columns.Add(New DataColumn("JTLCompanyIDs", GetType(Integer)))
+				tabSettings.Columns.Add(New DataColumn("JTLCompanyIDs", GetType(String)))
 				' The old single company ID is copied into the new column before JTLCompanyID
 				' is reset to -1. Swapping these two lines would copy -1.
 				tabSettings.Rows(0).Item("JTLCompanyIDs") = tabSettings.Rows(0).Item("JTLCompanyID").ToString

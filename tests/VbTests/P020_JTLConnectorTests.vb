@@ -55,14 +55,14 @@ Public Class P020_JTLConnectorTests
         End Using
     End Sub
 
-    Private Sub WriteSettingsFile(version As String)
+    Private Sub WriteSettingsFile(version As String, Optional settings As String = "")
         File.WriteAllText(Path.Combine(_Folder, clsJTLConnectorBase.DATABASEFILENAME),
             "<?xml version=""1.0"" standalone=""yes""?>" &
             "<dtsDataBase xmlns=""http://tempuri.org/dtsDataBase.xsd"">" &
             "<tabDataBaseVersion><Version>" & version & "</Version></tabDataBaseVersion>" &
             "<tabSettings><SQLServerName>SRV01\JTL</SQLServerName><SQLDatabaseName>eazybusiness</SQLDatabaseName>" &
             "<UserName>sa</UserName><Password>geheim</Password><ExportPath>C:\Export</ExportPath><ZipFile>true</ZipFile>" &
-            "<DateFrom>2014-06-01T00:00:00+02:00</DateFrom><DateTo>2014-06-30T00:00:00+02:00</DateTo></tabSettings>" &
+            "<DateFrom>2014-06-01T00:00:00+02:00</DateFrom><DateTo>2014-06-30T00:00:00+02:00</DateTo>" & settings & "</tabSettings>" &
             "</dtsDataBase>")
     End Sub
 
@@ -104,6 +104,18 @@ Public Class P020_JTLConnectorTests
             End With
         End Using
         Assert.True(File.Exists(Path.Combine(_Folder, "BackUp_14_7_1_18_6_1", clsJTLConnectorBase.DATABASEFILENAME)))
+    End Sub
+
+    <Fact>
+    Public Sub Init_UpgradesASettingsFileOfVersion17_3_1WithoutCompany()
+        WriteSettingsFile("17.3.1", "<JTLCompanyID></JTLCompanyID>")
+
+        Using connectorBase As New clsJTLConnectorBase
+            ClosingMessageBoxes(AddressOf connectorBase.Init)
+
+            Assert.Equal("18.6.1", connectorBase.DataBaseVersion)
+            Assert.Equal("", connectorBase.Settings.SettingsRow.JTLCompanyIDs)
+        End Using
     End Sub
 
     <Fact>
