@@ -22,8 +22,8 @@ namespace CsTests
                 Assert.Empty(shared);
             }
             Assert.All(countries, c => Assert.Matches("^[A-Z]{3}$", c.CurrencyCode));
-            var sriLanka = countries.Single(c => c.Iso2Code == "LK");
-            Assert.Equal(("LKA", "LKR"), (sriLanka.Iso3Code, sriLanka.CurrencyCode));
+            Assert.Equal(new[] { "LKA LKR", "FRO DKK", "FJI FJD", "WLF XPF", "NPL NPR" },
+                new[] { "LK", "FO", "FJ", "WF", "NP" }.Select(iso2 => countries.Single(c => c.Iso2Code == iso2)).Select(c => c.Iso3Code + " " + c.CurrencyCode));
         }
 
         [Fact]
