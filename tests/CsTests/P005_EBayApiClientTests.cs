@@ -73,6 +73,7 @@ namespace CsTests
 
             Assert.Empty(await client.DownloadPayoutsAsCSV(new DateTime(2024, 5, 1), new DateTime(2024, 5, 31)));
             Assert.Single(await client.DownloadPayoutsAsCSV(new DateTime(2024, 4, 1), new DateTime(2024, 5, 31)));
+            Assert.Single(await client.DownloadPayoutsAsCSV(new DateTime(2024, 4, 1, 0, 0, 0, DateTimeKind.Local), new DateTime(2024, 5, 31, 0, 0, 0, DateTimeKind.Local)));
         }
 
         [Fact]

@@ -192,7 +192,7 @@ namespace Ixnovia.Company.EBay.Connector
         private async Task<string> GetPayouts(DateTime reportsSince, DateTime reportsUntil, int offset = 0)
         {
             var endpoint =
-                $"/sell/finances/v1/payout?limit={Limit}&offset={offset}&filter=payoutDate:[{reportsSince:O}Z..{reportsUntil:O}Z]"; //RFC3339 encoded
+                $"/sell/finances/v1/payout?limit={Limit}&offset={offset}&filter=payoutDate:[{DateTime.SpecifyKind(reportsSince, DateTimeKind.Unspecified):O}Z..{DateTime.SpecifyKind(reportsUntil, DateTimeKind.Unspecified):O}Z]"; //RFC3339 encoded
             var response = await _apiClient.GetAsync(_basezUrl + endpoint);
             if (!response.IsSuccessStatusCode)
             {
