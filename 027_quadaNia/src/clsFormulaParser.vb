@@ -270,7 +270,18 @@ Public Class clsFormulaParser
                         End If
                     End If
 
-                    ' When none of the three cases matched, the caller still gets a value.
+                    If tmpResult.Trim = "" Then
+                        ' Case 4: the sub interval starts before the main one and ends after it,
+                        ' so the whole main interval counts. Example: main 08:00 to 16:00, sub
+                        ' 06:00 to 18:00 gives 08:00:00.
+                        If SubIntervallVon < MainIntervallVon AndAlso SubIntervallBis > MainIntervallBis Then
+                            Dim tmpSubIntervall4 As TimeSpan = MainIntervallBis - MainIntervallVon
+                            If MainIntervallBis.TimeOfDay = tmpTimeEndOfDay Then tmpSubIntervall4 = tmpSubIntervall4.Add(SecondTimeDiff)
+                            tmpResult = tmpSubIntervall4.ToString
+                        End If
+                    End If
+
+                    ' When none of the four cases matched, the caller still gets a value.
                     If tmpResult.Trim = "" Then tmpResult = "0"
             End Select
 
